@@ -1,0 +1,45 @@
+''' <summary>
+''' Media files made with ffmpeg for the tests, in a folder of their own.
+''' </summary>
+Public Module TestMedia
+
+    Public ReadOnly Property Folder As String
+        Get
+            Dim f As String = Path.Combine(Path.GetTempPath(), "srs-tests")
+            Directory.CreateDirectory(f)
+            Return f
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' A test-pattern video of the given size and length (with a tone when withAudio).
+    ''' </summary>
+    Public Function MakeVideo(ByVal name As String, ByVal seconds As Integer, Optional ByVal width As Integer = 320, Optional ByVal height As Integer = 240, Optional ByVal withAudio As Boolean = False) As String
+        Dim file As String = Path.Combine(Folder, name)
+        If IO.File.Exists(file) Then IO.File.Delete(file)
+        Dim audio As String = If(withAudio, String.Format(" -f lavfi -i sine=frequency=440:duration={0}", seconds), "")
+        Run("ffmpeg", String.Format("-y -loglevel error -f lavfi -i testsrc=size={0}x{1}:rate=10:duration={2}{3} -pix_fmt yuv420p ""{4}""", width, height, seconds, audio, file))
+        Return file
+    End Function
+
+    Public Function Run(ByVal program As String, ByVal arguments As String) As String
+        Dim psi As New ProcessStartInfo(program, arguments) With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        Using p As Process = Process.Start(psi)
+            Dim output As String = p.StandardOutput.ReadToEnd()
+            p.WaitForExit()
+            Return output
+        End Using
+    End Function
+
+    ''' <summary>
+    ''' Lets the forms handle their pending messages for a while.
+    ''' </summary>
+    Public Sub Pump(ByVal milliseconds As Integer)
+        Dim until As Date = Now.AddMilliseconds(milliseconds)
+        Do
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Loop While Now < until
+    End Sub
+
+End Module
