@@ -55,6 +55,12 @@ Public Class Lang
     Public Shared ReadOnly Property convertGettingStarted3 As String = "Select output profile"
     Public Shared ReadOnly Property convertGettingStarted4 As String = "Click [#Start#] button to start convert"
     Public Shared ReadOnly Property convertSupportedSubtitleFiles As String = "Supported subtitle files"
+    Public Shared ReadOnly Property convertSupportedMediaFiles As String = "Supported media files"
+    Public Shared ReadOnly Property convertOutputProfile As String = "Output profile"
+    Public Shared ReadOnly Property convertStatus As String = "Status"
+    Public Shared ReadOnly Property convertWaiting As String = "Waiting"
+    Public Shared ReadOnly Property convertConverting As String = "Converting"
+    Public Shared ReadOnly Property convertFailed As String = "Failed"
 #End Region
 
 #Region "Video edit"

@@ -134,6 +134,27 @@ Public Module Tools
             Return Convert.ToBase64String(m1.ToArray) = Convert.ToBase64String(m2.ToArray)
         End Using
     End Function
+
+    ''' <summary>
+    ''' Puts the picture on the clipboard. Mono's X11 clipboard does not hand pictures to other
+    ''' programs, so off Windows the picture is also given to xclip as image/png.
+    ''' </summary>
+    Public Sub SetClipboardImage(ByVal image As Image)
+        Try
+            My.Computer.Clipboard.SetImage(image)
+            If Environment.OSVersion.Platform = PlatformID.Win32NT Then Exit Sub
+            ' Sends Mono's own claim to the X server first, so it does not take the clipboard back.
+            Application.DoEvents()
+            Dim psi As New ProcessStartInfo("xclip", "-selection clipboard -t image/png -i") With {.UseShellExecute = False, .RedirectStandardInput = True}
+            Using p As Process = Process.Start(psi)
+                image.Save(p.StandardInput.BaseStream, Imaging.ImageFormat.Png)
+                p.StandardInput.Close()
+                p.WaitForExit(5000)
+            End Using
+        Catch ex As Exception
+            log(ex.ToString)
+        End Try
+    End Sub
 #End Region
 
 #Region "Files"
@@ -177,6 +198,17 @@ Public Module Tools
             log(ex.ToString)
         End Try
     End Sub
+
+    ''' <summary>
+    ''' What a file holds by its streams: no video and no sound (or no file) is Invalid.
+    ''' </summary>
+    Public Function CheckMediaFileType(ByVal MI As MediaInfoWrapper.MediaInfo) As Zenvitor.Mplayer.MediaFileType
+        If MI Is Nothing OrElse MI.GeneralCount = 0 Then Return Zenvitor.Mplayer.MediaFileType.Invalid
+        If MI.VideoCount > 0 AndAlso MI.AudioCount > 0 Then Return Zenvitor.Mplayer.MediaFileType.BothVideoAndAudio
+        If MI.VideoCount > 0 Then Return Zenvitor.Mplayer.MediaFileType.VideoOnly
+        If MI.AudioCount > 0 Then Return Zenvitor.Mplayer.MediaFileType.AudioOnly
+        Return Zenvitor.Mplayer.MediaFileType.Invalid
+    End Function
 #End Region
 
     Public Class Regex

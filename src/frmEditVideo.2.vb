@@ -37,7 +37,7 @@ Partial Public Class frmEditVideo
     End Sub
 
 
-    Private Sub btnPlaySelection_Click(sender As Object, e As EventArgs)
+    Private Sub btnPlaySelection_Click(sender As Object, e As EventArgs) Handles btnPlaySelection.Click
         Try
             Select Case Mplayer.PlayStatus
                 Case Zenvitor.Mplayer.MediaStatus.Stopped '如果是停止状态，立即播放
@@ -59,7 +59,7 @@ Partial Public Class frmEditVideo
         End Try
     End Sub
 
-    Private Sub dtpTrimTime_ValueChanged(sender As Object, e As EventArgs)
+    Private Sub dtpTrimTime_ValueChanged(sender As Object, e As EventArgs) Handles dtpTrimStartTime.ValueChanged, dtpTrimEndTime.ValueChanged
         Try
             ' Only the time of day is read from each picker and the date part is ignored, so
             ' 01:02:03 becomes 1*3600 + 2*60 + 3 = 3723 seconds.
@@ -116,7 +116,7 @@ Partial Public Class frmEditVideo
         End Try
     End Sub
 
-    Private Sub trimBar_RangeChanged(sender As Object, e As EventArgs)
+    Private Sub trimBar_RangeChanged(sender As Object, e As EventArgs) Handles trimBar.RangeChanged
         ' Only a drag of the left or right handle seeks, and any other active mark is ignored.
         If Not trimBar.ActiveMarkDirection = ZenvitorRangeBar.ActiveMarkType.left AndAlso Not trimBar.ActiveMarkDirection = ZenvitorRangeBar.ActiveMarkType.right Then
             Return
@@ -142,7 +142,7 @@ Partial Public Class frmEditVideo
         End If
     End Sub
 
-    Private Sub trimBar_RangeChanging(sender As Object, e As EventArgs)
+    Private Sub trimBar_RangeChanging(sender As Object, e As EventArgs) Handles trimBar.RangeChanging
         Dim startPosition = trimBar.RangeMinimum
         Dim destinateTime = trimBar.RangeMaximum
 
@@ -215,7 +215,7 @@ Partial Public Class frmEditVideo
 
     End Sub
 
-    Private Sub TrackBarcontrast_Scroll(sender As Object, e As EventArgs)
+    Private Sub TrackBarcontrast_Scroll(sender As Object, e As EventArgs) Handles TrackBarcontrast.Scroll
         If init Then Exit Sub
 
         ' This flag stops the numeric box's ValueChanged handler from writing the value back to
@@ -230,7 +230,7 @@ Partial Public Class frmEditVideo
         isEffect_Trackbar_Scroll = False
     End Sub
 
-    Private Sub TrackBarbrightness_Scroll(sender As Object, e As EventArgs)
+    Private Sub TrackBarbrightness_Scroll(sender As Object, e As EventArgs) Handles TrackBarbrightness.Scroll
         If init Then Exit Sub
         isEffect_Trackbar_Scroll = True
 
@@ -241,7 +241,7 @@ Partial Public Class frmEditVideo
         isEffect_Trackbar_Scroll = False
     End Sub
 
-    Private Sub TrackBarsaturation_Scroll(sender As Object, e As EventArgs)
+    Private Sub TrackBarsaturation_Scroll(sender As Object, e As EventArgs) Handles TrackBarsaturation.Scroll
         If init Then Exit Sub
 
         isEffect_Trackbar_Scroll = True
@@ -254,7 +254,7 @@ Partial Public Class frmEditVideo
         isEffect_Trackbar_Scroll = False
     End Sub
 
-    Private Sub nudcontrast_ValueChanged(sender As Object, e As EventArgs)
+    Private Sub nudcontrast_ValueChanged(sender As Object, e As EventArgs) Handles nudcontrast.ValueChanged
         If init Then Exit Sub
 
         ' Skipped when the change came from a trackbar scroll, which has already updated _effect
@@ -266,7 +266,7 @@ Partial Public Class frmEditVideo
         End If
     End Sub
 
-    Private Sub nudbrightness_ValueChanged(sender As Object, e As EventArgs)
+    Private Sub nudbrightness_ValueChanged(sender As Object, e As EventArgs) Handles nudbrightness.ValueChanged
         If init Then Exit Sub
 
         If Not isEffect_Trackbar_Scroll Then
@@ -276,7 +276,7 @@ Partial Public Class frmEditVideo
         End If
     End Sub
 
-    Private Sub nudsaturation_ValueChanged(sender As Object, e As EventArgs)
+    Private Sub nudsaturation_ValueChanged(sender As Object, e As EventArgs) Handles nudsaturation.ValueChanged
         If init Then Exit Sub
 
         If Not isEffect_Trackbar_Scroll Then
@@ -286,7 +286,7 @@ Partial Public Class frmEditVideo
         End If
     End Sub
 
-    Private Sub nudAudioDelay_ValueChanged(sender As Object, e As EventArgs)
+    Private Sub nudAudioDelay_ValueChanged(sender As Object, e As EventArgs) Handles nudAudioDelay.ValueChanged
         If init Then Exit Sub
 
         _effect.AudioDelay = nudAudioDelay.Value
@@ -345,7 +345,7 @@ Partial Public Class frmEditVideo
         End Try
     End Sub
 
-    Private Sub cbCodePage_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub cbCodePage_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbCodePage.SelectedIndexChanged
         Try
             If Not init Then
                 Dim str As String
@@ -392,7 +392,7 @@ Partial Public Class frmEditVideo
         End If
     End Sub
 
-    Private Sub btnBrowseSubtitle_Click(sender As Object, e As EventArgs)
+    Private Sub btnBrowseSubtitle_Click(sender As Object, e As EventArgs) Handles btnBrowseSubtitle.Click
         Try
             Dim ofd As New OpenFileDialog()
 
@@ -420,7 +420,7 @@ Partial Public Class frmEditVideo
         End Try
     End Sub
 
-    Private Sub nudSubtitleSize_ValueChanged(sender As Object, e As EventArgs)
+    Private Sub nudSubtitleSize_ValueChanged(sender As Object, e As EventArgs) Handles nudSubtitleSize.ValueChanged
         If Not Mplayer Is Nothing Then
             ' Commands go only to a running player process, while the stored setting below is
             ' updated either way.
@@ -434,7 +434,7 @@ Partial Public Class frmEditVideo
         End If
     End Sub
 
-    Private Sub nudSubtitleDelay_ValueChanged(sender As Object, e As EventArgs)
+    Private Sub nudSubtitleDelay_ValueChanged(sender As Object, e As EventArgs) Handles nudSubtitleDelay.ValueChanged
         If Not Mplayer Is Nothing Then
             If Mplayer.HasExited = False Then
                 Mplayer.SubtitleDelay(nudSubtitleDelay.Value)
@@ -446,7 +446,7 @@ Partial Public Class frmEditVideo
         End If
     End Sub
 
-    Private Sub nudSubtitlePos_ValueChanged(sender As Object, e As EventArgs)
+    Private Sub nudSubtitlePos_ValueChanged(sender As Object, e As EventArgs) Handles nudSubtitlePos.ValueChanged
         If Not Mplayer Is Nothing Then
             If Mplayer.HasExited = False Then
                 ' The position is sent to the running player and the preview is then restarted so
@@ -461,7 +461,7 @@ Partial Public Class frmEditVideo
         End If
     End Sub
 
-    Private Sub cbSubtitleBuildIn_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub cbSubtitleBuildIn_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbSubtitleBuildIn.SelectedIndexChanged
         Try
             If Not init Then
                 If Not Mplayer Is Nothing Then
@@ -481,7 +481,7 @@ Partial Public Class frmEditVideo
         End Try
     End Sub
 
-    Private Sub rbSubtitlePlugIn_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub rbSubtitlePlugIn_CheckedChanged(sender As Object, e As EventArgs) Handles rbSubtitlePlugIn.CheckedChanged
         Try
             txtSubtitlePath.Enabled = rbSubtitlePlugIn.Checked
             btnBrowseSubtitle.Enabled = rbSubtitlePlugIn.Checked
@@ -495,7 +495,7 @@ Partial Public Class frmEditVideo
         End Try
     End Sub
 
-    Private Sub rbSubtitleBuildIn_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub rbSubtitleBuildIn_CheckedChanged(sender As Object, e As EventArgs) Handles rbSubtitleBuildIn.CheckedChanged
         cbSubtitleBuildIn.Enabled = rbSubtitleBuildIn.Checked
 
         If Not li Is Nothing Then
@@ -503,7 +503,7 @@ Partial Public Class frmEditVideo
         End If
     End Sub
 
-    Private Sub fontComboBoxSubtitle_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub fontComboBoxSubtitle_SelectedIndexChanged(sender As Object, e As EventArgs) Handles fontComboBoxSubtitle.SelectedIndexChanged
         Try
             If Not init Then
                 Dim fontName As String = fontComboBoxSubtitle.Text.Trim
@@ -547,7 +547,7 @@ Partial Public Class frmEditVideo
         End Try
     End Sub
 
-    Private Sub llShowLogs_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs)
+    Private Sub llShowLogs_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles llShowLogs.LinkClicked
 
     End Sub
 
@@ -583,7 +583,7 @@ Partial Public Class frmEditVideo
 
 #End Region
 
-    Private Sub llCodePageHelp_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs)
+    Private Sub llCodePageHelp_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles llCodePageHelp.LinkClicked
         Try
             Open("http://msdn.microsoft.com/en-us/library/dd317756.aspx")
         Catch ex As Exception
@@ -596,7 +596,7 @@ Partial Public Class frmEditVideo
     ''' Image suffix 1 is the normal state, 2 the hover state and 3 the pressed state, chosen by the
     ''' play status.
     ''' </summary>
-    Private Sub btnPlay_MouseDown(sender As Object, e As MouseEventArgs)
+    Private Sub btnPlay_MouseDown(sender As Object, e As MouseEventArgs) Handles btnStartPlay.MouseDown
         Select Case Mplayer.PlayStatus
             Case Zenvitor.Mplayer.MediaStatus.Stopped, Zenvitor.Mplayer.MediaStatus.Playing
                 btnStartPlay.Image = My.Resources.play_3
@@ -605,7 +605,7 @@ Partial Public Class frmEditVideo
         End Select
     End Sub
 
-    Private Sub btnPlay_MouseEnter(sender As Object, e As EventArgs)
+    Private Sub btnPlay_MouseEnter(sender As Object, e As EventArgs) Handles btnStartPlay.MouseEnter
         Select Case Mplayer.PlayStatus
             Case Zenvitor.Mplayer.MediaStatus.Paused
                 btnStartPlay.Image = My.Resources.pauseplay2
@@ -614,7 +614,7 @@ Partial Public Class frmEditVideo
         End Select
     End Sub
 
-    Private Sub btnPlay_MouseLeave(sender As Object, e As EventArgs)
+    Private Sub btnPlay_MouseLeave(sender As Object, e As EventArgs) Handles btnStartPlay.MouseLeave
         Select Case Mplayer.PlayStatus
             Case Zenvitor.Mplayer.MediaStatus.Paused
                 btnStartPlay.Image = My.Resources.pauseplay1
@@ -623,26 +623,26 @@ Partial Public Class frmEditVideo
         End Select
     End Sub
 
-    Private Sub btnStop_MouseDown(sender As Object, e As MouseEventArgs)
+    Private Sub btnStop_MouseDown(sender As Object, e As MouseEventArgs) Handles btnStopPlay.MouseDown
         btnStopPlay.Image = My.Resources.stopplay3
     End Sub
 
-    Private Sub btnStop_MouseEnter(sender As Object, e As EventArgs)
+    Private Sub btnStop_MouseEnter(sender As Object, e As EventArgs) Handles btnStopPlay.MouseEnter
         btnStopPlay.Image = My.Resources.stopplay2
     End Sub
 
-    Private Sub btnStop_MouseLeave(sender As Object, e As EventArgs)
+    Private Sub btnStop_MouseLeave(sender As Object, e As EventArgs) Handles btnStopPlay.MouseLeave
         btnStopPlay.Image = My.Resources.stopplay1
     End Sub
 
-    Private Sub btnStop_MouseUp(sender As Object, e As MouseEventArgs)
+    Private Sub btnStop_MouseUp(sender As Object, e As MouseEventArgs) Handles btnStopPlay.MouseUp
         btnStopPlay.Image = My.Resources.stopplay1
     End Sub
 
     ''' <summary>
     ''' A user scroll seeks to the new position and resumes a paused preview.
     ''' </summary>
-    Private Sub player_trackbar_Scroll(sender As Object, e As EventArgs)
+    Private Sub player_trackbar_Scroll(sender As Object, e As EventArgs) Handles player_trackbar.Scroll
         If Not Mplayer Is Nothing Then
             Mplayer.SetSeek(player_trackbar.Value, player_trackbar.Max, False)
             btnStartPlay.Image = My.Resources.pauseplay1
@@ -687,6 +687,7 @@ Partial Public Class frmEditVideo
     ''' </summary>
     Protected Overrides Function ProcessCmdKey(ByRef msg As Message, keyData As Keys) As Boolean
         Try
+            bHandled = False
             Select Case keyData
                 Case Keys.Up
                     If TrackBarVolume.Value < 10 Then TrackBarVolume.Value += 1 : TrackBarVolume_Scroll(Nothing, Nothing)

@@ -1055,7 +1055,7 @@ Partial Class frmEditVideo
         Me.player.LineWidth = 3
         Me.player.Location = New System.Drawing.Point(0, 0)
         Me.player.MediaInfo = Nothing
-        Me.player.MediaType = ScreenRecordingSuite.Apowersoft.Mplayer.MediaFileType.BothVideoAndAudio
+        Me.player.MediaType = ScreenRecordingSuite.Zenvitor.Mplayer.MediaFileType.BothVideoAndAudio
         Me.player.Name = "player"
         Me.player.PlayedSeconds = 0
         Me.player.ShowCrop = False
@@ -1377,5 +1377,103 @@ Partial Class frmEditVideo
         Me.PerformLayout()
 
     End Sub
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+    Friend WithEvents llShowLogs As System.Windows.Forms.LinkLabel
+    Friend WithEvents PanelLeftMenu As System.Windows.Forms.Panel
+    Friend WithEvents Ctl_options_menu_Subtitle As ScreenRecordingSuite.ctl_options_menu
+    Friend WithEvents Ctl_options_menu_Effect As ScreenRecordingSuite.ctl_options_menu
+    Friend WithEvents Ctl_options_menu_Crop As ScreenRecordingSuite.ctl_options_menu
+    Friend WithEvents Ctl_options_menu_Trim As ScreenRecordingSuite.ctl_options_menu
+    Friend WithEvents PanelBOTTOM As System.Windows.Forms.Panel
+    Friend WithEvents PictureBox8 As System.Windows.Forms.PictureBox
+    Friend WithEvents PanelRight As System.Windows.Forms.Panel
+    Friend WithEvents TabControlActions As System.Windows.Forms.TabControl
+    Friend WithEvents TabPageTrim As System.Windows.Forms.TabPage
+    Friend WithEvents cbTrim As System.Windows.Forms.CheckBox
+    Friend WithEvents PanelTrim As System.Windows.Forms.Panel
+    Friend WithEvents btnResetTrim As System.Windows.Forms.Button
+    Friend WithEvents btnPlaySelection As System.Windows.Forms.Button
+    Friend WithEvents dtpTrimEndTime As System.Windows.Forms.DateTimePicker
+    Friend WithEvents dtpTrimStartTime As System.Windows.Forms.DateTimePicker
+    Friend WithEvents lblTrimDuration As System.Windows.Forms.Label
+    Friend WithEvents lblDuration As System.Windows.Forms.Label
+    Friend WithEvents lblTrimStartTime As System.Windows.Forms.Label
+    Friend WithEvents lblTrimEndTime As System.Windows.Forms.Label
+    Friend WithEvents TabPageCrop As System.Windows.Forms.TabPage
+    Friend WithEvents cbCrop As System.Windows.Forms.CheckBox
+    Friend WithEvents PanelCrop As System.Windows.Forms.Panel
+    Friend WithEvents nudTopMargin As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nudLeftMargin As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nudCropAreaHeight As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nudCropAreaWidth As System.Windows.Forms.NumericUpDown
+    Friend WithEvents btnResetCrop As System.Windows.Forms.Button
+    Friend WithEvents lblTopMargin As System.Windows.Forms.Label
+    Friend WithEvents lblOriginalSize As System.Windows.Forms.Label
+    Friend WithEvents lblLeftMargin As System.Windows.Forms.Label
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents lblCropAreaSize As System.Windows.Forms.Label
+    Friend WithEvents lblPositionCropArea As System.Windows.Forms.Label
+    Friend WithEvents lblOrginalSize As System.Windows.Forms.Label
+    Friend WithEvents TabPageEffects As System.Windows.Forms.TabPage
+    Friend WithEvents cbEffect As System.Windows.Forms.CheckBox
+    Friend WithEvents PanelEffect As System.Windows.Forms.Panel
+    Friend WithEvents nudAudioDelay As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nudsaturation As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nudcontrast As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nudbrightness As System.Windows.Forms.NumericUpDown
+    Friend WithEvents btnResetEffect As System.Windows.Forms.Button
+    Friend WithEvents PictureBox4 As System.Windows.Forms.PictureBox
+    Friend WithEvents lblAudioDelayTips As System.Windows.Forms.Label
+    Friend WithEvents lblDelay As System.Windows.Forms.Label
+    Friend WithEvents PictureBox3 As System.Windows.Forms.PictureBox
+    Friend WithEvents lblContrast As System.Windows.Forms.Label
+    Friend WithEvents PictureBox2 As System.Windows.Forms.PictureBox
+    Friend WithEvents lblBrightness As System.Windows.Forms.Label
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents lblSaturation As System.Windows.Forms.Label
+    Friend WithEvents TrackBarcontrast As System.Windows.Forms.TrackBar
+    Friend WithEvents TrackBarbrightness As System.Windows.Forms.TrackBar
+    Friend WithEvents TrackBarsaturation As System.Windows.Forms.TrackBar
+    Friend WithEvents TabPageSubtitles As System.Windows.Forms.TabPage
+    Friend WithEvents cbSubtitle As System.Windows.Forms.CheckBox
+    Friend WithEvents PanelSubtitle As System.Windows.Forms.Panel
+    Friend WithEvents nudSubtitlePos As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nudSubtitleDelay As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nudSubtitleSize As System.Windows.Forms.NumericUpDown
+    Friend WithEvents cbCodePage As System.Windows.Forms.ComboBox
+    Friend WithEvents fontComboBoxSubtitle As System.Windows.Forms.ComboBox
+    Friend WithEvents cbSubtitleBuildIn As System.Windows.Forms.ComboBox
+    Friend WithEvents txtSubtitlePath As System.Windows.Forms.TextBox
+    Friend WithEvents rbSubtitleBuildIn As System.Windows.Forms.RadioButton
+    Friend WithEvents rbSubtitlePlugIn As System.Windows.Forms.RadioButton
+    Friend WithEvents btnBrowseSubtitle As System.Windows.Forms.Button
+    Friend WithEvents llCodePageHelp As System.Windows.Forms.LinkLabel
+    Friend WithEvents lblSubtitlePos As System.Windows.Forms.Label
+    Friend WithEvents lblCodePage As System.Windows.Forms.Label
+    Friend WithEvents lblSubtitleSize As System.Windows.Forms.Label
+    Friend WithEvents lblSubtitleDelay As System.Windows.Forms.Label
+    Friend WithEvents lblFontName As System.Windows.Forms.Label
+    Friend WithEvents PanelTOP As System.Windows.Forms.Panel
+    Friend WithEvents PanelPlayer As System.Windows.Forms.Panel
+    Friend WithEvents player As ScreenRecordingSuite.ctl_player
+    Friend WithEvents PanelControl As System.Windows.Forms.Panel
+    Friend WithEvents player_trackbar As ScreenRecordingSuite.ctl_player_trackbar
+    Friend WithEvents PictureBox7 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox6 As System.Windows.Forms.PictureBox
+    Friend WithEvents btnStopPlay As System.Windows.Forms.PictureBox
+    Friend WithEvents btnStartPlay As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox5 As System.Windows.Forms.PictureBox
+    Friend WithEvents btnVolume As System.Windows.Forms.PictureBox
+    Friend WithEvents TrackBarVolume As ScreenRecordingSuite.myVolume
+    Friend WithEvents lblPlayedTime As System.Windows.Forms.Label
+    Friend WithEvents panelTrimBar As System.Windows.Forms.Panel
+    Friend WithEvents trimBar As ScreenRecordingSuite.ApowersoftRangeBar
+    Friend WithEvents btnResize As System.Windows.Forms.PictureBox
+    Friend WithEvents TimerOpacity As System.Windows.Forms.Timer
+    Friend WithEvents btnOK As System.Windows.Forms.Button
+    Friend WithEvents btnCancel As System.Windows.Forms.Button
+    Friend WithEvents p As ScreenRecordingSuite.p
+    Friend WithEvents cbKeepAspect As System.Windows.Forms.CheckBox
 
 End Class

@@ -1,7 +1,54 @@
-Imports ScreenRecordingSuite.Apowersoft
+Imports ScreenRecordingSuite.Zenvitor
 
 Partial Public Class frmEditVideo
     Inherits System.Windows.Forms.Form
+
+#Region "Fields and constructor"
+
+    ''' <summary>The item edited; ListItem is the same item.</summary>
+    Private li As ListItem
+
+    Private ReadOnly Property ListItem As ListItem
+        Get
+            Return li
+        End Get
+    End Property
+
+    ' Copies of the item's edits: OK hands them back, Cancel drops them.
+    Private _trim As TrimInfo
+    Private _crop As CropInfo
+    Private _effect As EffectInfo
+    Private _subtitle As SubtitleInfo
+    Private _audio As AudioInfo
+
+    Private MI As MediaInfoWrapper.MediaInfo
+    Private Mplayer As Mplayer
+    Private _duration As Integer
+    Private _video_width As Integer
+    Private _video_height As Integer
+
+    ''' <summary>True while the item's edits are loaded into the controls.</summary>
+    Private init As Boolean = False
+    Private isEffect_Trackbar_Scroll As Boolean = False
+    Private hasVolume As Boolean = True
+    Private bHandled As Boolean = False
+    Private Opacity_Action As OpacityAction = OpacityAction.Loading
+
+    Public Sub New(ByVal item As ListItem)
+        InitializeComponent()
+        li = item
+        MI = item.MediaInfo
+        _duration = item.Duration
+        _video_width = item.VideoWidth
+        _video_height = item.VideoHeight
+        _trim = ScreenRecordingSuite.ListItem.Copy(item.Trim)
+        _crop = ScreenRecordingSuite.ListItem.Copy(item.Crop)
+        _effect = ScreenRecordingSuite.ListItem.Copy(item.Effect)
+        _subtitle = ScreenRecordingSuite.ListItem.Copy(item.Subtitle)
+        _audio = ScreenRecordingSuite.ListItem.Copy(item.Audio)
+    End Sub
+
+#End Region
 
 #Region "change language "
 
@@ -123,7 +170,7 @@ Partial Public Class frmEditVideo
 
 #Region "option button"
 
-    Private Sub Ctl_options_menu_Trim_OptionsMenuClick(ByVal sender As ctl_options_menu)
+    Private Sub Ctl_options_menu_Trim_OptionsMenuClick(ByVal sender As ctl_options_menu) Handles Ctl_options_menu_Trim.OptionsMenuClick, Ctl_options_menu_Crop.OptionsMenuClick, Ctl_options_menu_Effect.OptionsMenuClick, Ctl_options_menu_Subtitle.OptionsMenuClick
         ' Only one menu entry stays selected. The choice also sets the tab and is remembered in
         ' li.LastMenuNav.
         For Each control As ctl_options_menu In PanelLeftMenu.Controls
@@ -155,26 +202,26 @@ Partial Public Class frmEditVideo
 
 #Region "menu opacity transaction"
 
-    Private Sub Me_Shown(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Me_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         ' The form becomes fully opaque on the first timer tick after it is shown. The timer then
         ' turns itself off, so this happens only once.
         Opacity_Action = OpacityAction.Loading
         TimerOpacity.Enabled = True
     End Sub
 
-    Private Sub TimerOpacity_Tick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TimerOpacity_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles TimerOpacity.Tick
         TimerOpacity.Enabled = False
         Me.Opacity = 1.0
     End Sub
 
-    Private Sub Me_Closing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub Me_Closing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Try
 
             ' Playback is stopped before leftover player processes are killed. The subtitle check
             ' and log run after both.
             Opacity_Action = OpacityAction.Closing
             Me.StopPlay()
-            Dim ProcessList() As Process = Process.GetProcessesByName("ApowersoftPlayer.dll")
+            Dim ProcessList() As Process = Process.GetProcessesByName(Var.MplayerName)
             Dim i As Process
             ' Each Kill is wrapped in its own Try, so one process that cannot be killed does not
             ' stop the others. A process may also exit between the HasExited check and Kill.
@@ -270,7 +317,7 @@ Partial Public Class frmEditVideo
         Try
             ' Audio-only files have no picture to crop, so cropping is switched off and cannot be
             ' enabled.
-            If Not li.MediaFileType = Apowersoft.Mplayer.MediaFileType.AudioOnly Then
+            If Not li.MediaFileType = Zenvitor.Mplayer.MediaFileType.AudioOnly Then
                 cbCrop.Checked = _crop.Enabled
                 Me.lblOrginalSize.Text = CStr(_video_width) + "x" + CStr(_video_height)
 
@@ -311,7 +358,7 @@ Partial Public Class frmEditVideo
 
     Private Sub InitEffect()
         Try
-            If Not li.MediaFileType = Apowersoft.Mplayer.MediaFileType.AudioOnly Then
+            If Not li.MediaFileType = Zenvitor.Mplayer.MediaFileType.AudioOnly Then
                 cbEffect.Checked = _effect.Enabled
                 If _effect.Enabled Then
                     ' CInt rounds to the nearest whole number, with halves going to even, e.g. 2.5
@@ -367,7 +414,7 @@ Partial Public Class frmEditVideo
             End If
 
             GetSystemCodePage_And_SetDefaultSubtitleCodePage()
-            If Not li.MediaFileType = Apowersoft.Mplayer.MediaFileType.AudioOnly Then
+            If Not li.MediaFileType = Zenvitor.Mplayer.MediaFileType.AudioOnly Then
                 cbSubtitle.Checked = _subtitle.Enabled
                 If MI.TextCount > 0 Then
                     Me.cbSubtitleBuildIn.Items.Clear()
@@ -469,7 +516,7 @@ Partial Public Class frmEditVideo
 
 #Region "Form Load and"
 
-    Private Sub frmEdit_Load(sender As Object, e As EventArgs)
+    Private Sub frmEdit_Load(sender As Object, e As EventArgs) Handles Me.Load
         Try
             Me.Icon = My.Resources.logo
             llShowLogs.Visible = False
@@ -560,7 +607,7 @@ Partial Public Class frmEditVideo
 
     End Sub
 
-    Private Sub cbKeepAspect_CheckedChanged(ByVal sender As CheckBox, ByVal e As System.EventArgs)
+    Private Sub cbKeepAspect_CheckedChanged(ByVal sender As CheckBox, ByVal e As System.EventArgs) Handles cbKeepAspect.CheckedChanged
         player.KeepAspect = Me.cbKeepAspect.Checked
         ' Changing the aspect setting resets the crop frame drawn on the player.
         player.ResetCrop(True)
@@ -570,7 +617,7 @@ Partial Public Class frmEditVideo
 
 #Region "Play And Stop player"
 
-    Private Sub Ctl_player1_ShowPlayedTime(ByVal sender As ctl_player, ByVal time_sec As Integer, ByVal time_str As String)
+    Private Sub Ctl_player1_ShowPlayedTime(ByVal sender As ctl_player, ByVal time_sec As Integer, ByVal time_str As String) Handles player.ShowPlayedTime
         Try
             If Mplayer IsNot Nothing Then
                 Me.lblPlayedTime.Text = time_str
@@ -635,11 +682,11 @@ Partial Public Class frmEditVideo
         End Try
     End Sub
 
-    Private Sub btnStopPlay_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnStopPlay_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnStopPlay.Click
         StopPlay()
     End Sub
 
-    Private Sub btnPlay_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnPlay_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnStartPlay.Click
         StartPlay()
     End Sub
 
@@ -647,7 +694,7 @@ Partial Public Class frmEditVideo
 
 #Region "ProgressBarVolume"
 
-    Private Sub btnVolume_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub btnVolume_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnVolume.MouseDown
         If Mplayer IsNot Nothing Then
             Mplayer.SetMute()
 
@@ -662,7 +709,7 @@ Partial Public Class frmEditVideo
         End If
     End Sub
 
-    Private Sub btnVolume_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnVolume_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnVolume.MouseEnter
         If Not hasVolume Then
             btnVolume.Image = My.Resources.volume_no_enter
         Else
@@ -670,7 +717,7 @@ Partial Public Class frmEditVideo
         End If
     End Sub
 
-    Private Sub btnVolume_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnVolume_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnVolume.MouseLeave
         If Not hasVolume Then
             btnVolume.Image = My.Resources.volume_no
         Else
@@ -678,7 +725,7 @@ Partial Public Class frmEditVideo
         End If
     End Sub
 
-    Private Sub TrackBarVolume_Scroll(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TrackBarVolume_Scroll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TrackBarVolume.Scroll
         Try
             If Mplayer IsNot Nothing Then
                 ' The volume bar is scaled by 10 before being passed on, e.g. position 5 gives 50.

@@ -931,6 +931,8 @@ Public Class frmFullPlayer
         p.Visible = True
         PanelPlayerControl.Visible = True
         PanelPlayer.Dock = DockStyle.None
+        ' Mono does not give back the place the panel had before it was docked: below the caption.
+        PanelPlayer.Location = New Point(1, 24)
 
         PanelPlayer.Anchor = AnchorStyles.Top Or AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right
         PanelPlayer.Width = CInt(Me.Width - 2)

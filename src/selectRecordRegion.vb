@@ -421,6 +421,8 @@ Public Class selectRecordRegion
             pButtons.Visible = False
             FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
             Bounds = System.Windows.Forms.Screen.GetBounds(Me)
+            ' Without Manual, ShowDialog moves the form to the default place and the bounds are lost.
+            StartPosition = FormStartPosition.Manual
             _baseImage = GetDestopImage()
             ' The dimmed copy becomes the form background. _baseImage stays undimmed and is the
             ' source for the lit selection, the magnifier and the crop.

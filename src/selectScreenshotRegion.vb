@@ -63,6 +63,8 @@ Public Partial Class selectScreenshotRegion
         Me.FormBorderStyle = Windows.Forms.FormBorderStyle.None
         ' Covers only the screen the form is on.
         Me.Bounds = Screen.GetBounds(Me)
+        ' Without Manual, ShowDialog moves the form to the default place and the bounds are lost.
+        Me.StartPosition = FormStartPosition.Manual
 
         Try
             ' The undimmed capture stays in _baseImage. A dimmed copy becomes the background, and

@@ -38,12 +38,13 @@ Public Class StartTests
     End Sub
 
     <Test>
-    Public Sub OutputFolderIsKeptAndDefaultsUnderDocuments()
+    Public Sub OutputFolderIsKeptAndOtherSettingsKeepTheirDefaults()
         Config.outputFolder = ""
         Assert.AreEqual(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), App.Name), Config.outputFolder)
         Config.outputFolder = Folder
         ScreenRecordingSuite.My.Settings.Reload()
         Assert.AreEqual(Folder, Config.outputFolder)
+        Assert.AreEqual("F10", Config.hotkeyRecordingPause, "settings not read before the save keep their defaults")
     End Sub
 
     <Test>

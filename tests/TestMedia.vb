@@ -18,7 +18,7 @@ Public Module TestMedia
         Dim file As String = Path.Combine(Folder, name)
         If IO.File.Exists(file) Then IO.File.Delete(file)
         Dim audio As String = If(withAudio, String.Format(" -f lavfi -i sine=frequency=440:duration={0}", seconds), "")
-        Run("ffmpeg", String.Format("-y -loglevel error -f lavfi -i testsrc=size={0}x{1}:rate=10:duration={2}{3} -pix_fmt yuv420p ""{4}""", width, height, seconds, audio, file))
+        Run("ffmpeg", String.Format("-y -loglevel error -f lavfi -i testsrc=size={0}x{1}:rate=10:duration={2}{3} -g 10 -pix_fmt yuv420p ""{4}""", width, height, seconds, audio, file))
         Return file
     End Function
 
@@ -41,5 +41,34 @@ Public Module TestMedia
             Threading.Thread.Sleep(10)
         Loop While Now < until
     End Sub
+
+    ''' <summary>
+    ''' Runs the action, waits for the message box it leads to, closes it and returns its text
+    ''' ("" when none came within the time).
+    ''' </summary>
+    Public Function CaptureMessageBox(ByVal action As Action, Optional ByVal milliseconds As Integer = 10000) As String
+        Dim text As String = ""
+        Dim boxType As Type = GetType(System.Windows.Forms.MessageBox).GetNestedType("MessageBoxForm", Reflection.BindingFlags.NonPublic)
+        Dim watch As New Timer With {.Interval = 50}
+        AddHandler watch.Tick, Sub()
+                                   For Each f As Form In Application.OpenForms
+                                       If f.GetType Is boxType Then
+                                           text = CStr(boxType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f))
+                                           watch.Stop()
+                                           f.Close()
+                                           Exit For
+                                       End If
+                                   Next
+                               End Sub
+        watch.Start()
+        action()
+        Dim until As Date = Now.AddMilliseconds(milliseconds)
+        While text = "" AndAlso Now < until
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        End While
+        watch.Dispose()
+        Return text
+    End Function
 
 End Module
