@@ -95,6 +95,7 @@ Public Class Lang
     Public Shared ReadOnly Property editorText As String = "Text"
     Public Shared ReadOnly Property editorImage As String = "Image"
     Public Shared ReadOnly Property editorUndo As String = "Undo"
+    Public Shared ReadOnly Property editorDraw As String = "Draw"
 #End Region
 
 #Region "Player"
@@ -114,6 +115,7 @@ Public Class Lang
 #Region "Recording"
     Public Shared ReadOnly Property recordHowtoTips As String = "Drag the mouse to select a region, or click to select the window under the cursor.[#NewLine#]Drag the handles to resize it, double click inside it to accept, right click to cancel."
     Public Shared ReadOnly Property recordTipsFullscreen As String = "No space to display recording toolbar. It will be hidden.[#NewLine#]You can still use hotkeys or tray icon menu commands to pause or stop recording."
+    Public Shared ReadOnly Property webcamNotFound As String = "No webcam was found."
     Public Shared ReadOnly Property recordTipsWebcam As String = "The webcam window is inside the recording region. You can move and resize it, and right click it for more options."
     Public Shared ReadOnly Property recordTipsHotkey_Pause As String = "[#F10#]: pause recording."
     Public Shared ReadOnly Property recordTipsHotkey_Stop As String = "[#F7#]: stop recording."

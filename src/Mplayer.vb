@@ -116,7 +116,8 @@ Namespace Zenvitor
                     ElseIf .SubtitleFile <> "" Then
                         args.AppendFormat(" -sub ""{0}""", .SubtitleFile)
                     End If
-                    If .Encoding <> "" Then args.AppendFormat(" -subcp {0}", .Encoding)
+                    ' A code page number (as Video Edit keeps it) is named as the player knows it.
+                    If .Encoding <> "" Then args.AppendFormat(" -subcp {0}", If(.Encoding = "65001", "UTF-8", If(IsNumeric(.Encoding), "cp" & .Encoding, .Encoding)))
                     If .FontPath <> "" Then args.AppendFormat(" -font ""{0}""", .FontPath)
                     If .Size > 0 Then args.AppendFormat(" -subfont-text-scale {0}", Number(.Size))
                     If .Delay <> 0 Then args.AppendFormat(" -subdelay {0}", Number(.Delay))

@@ -197,6 +197,35 @@ Public Class ScreenRecording
     End Sub
 #End Region
 
+#Region "Webcams"
+    ''' <summary>The cameras the screen capturer sees: index to name (empty when none).</summary>
+    Public Shared Function getWebCamsBytescout() As Dictionary(Of Integer, String)
+        Dim cams As New Dictionary(Of Integer, String)
+        Try
+            For i As Integer = 0 To ScreenCapturer.WebCamCount - 1
+                cams.Add(i, ScreenCapturer.GetWebCamName(i))
+            Next
+        Catch ex As Exception
+            log(ex.ToString)
+        End Try
+        Return cams
+    End Function
+
+    ''' <summary>The video input devices (AForge): index in their enumeration order to name.</summary>
+    Public Shared Function getWebCamsAforge() As Dictionary(Of Integer, String)
+        Dim cams As New Dictionary(Of Integer, String)
+        Try
+            Dim devices As New AForge.Video.DirectShow.FilterInfoCollection(AForge.Video.DirectShow.FilterCategory.VideoInputDevice)
+            For i As Integer = 0 To devices.Count - 1
+                cams.Add(i, devices(i).Name)
+            Next
+        Catch ex As Exception
+            log(ex.ToString)
+        End Try
+        Return cams
+    End Function
+#End Region
+
     ''' <summary>
     ''' A new file name from the type and the time, e.g. "Screenshot_20121215_101500". With
     ''' withFolder the name is a full path in the output folder, with the type's extension, and

@@ -99,6 +99,17 @@ Public Module Tools
     End Function
 
     ''' <summary>
+    ''' Where a box of the size goes in area at position (a corner, a side's middle or the centre),
+    ''' margin pixels inside the area's edges.
+    ''' </summary>
+    Public Function PositionRectangle(ByVal area As Rectangle, ByVal size As Size, ByVal position As Var.Position, ByVal margin As Integer) As Rectangle
+        ' Var.Position runs row by row: column Position Mod 3, row Position \ 3.
+        Dim x() As Integer = {area.Left + margin, area.Left + (area.Width - size.Width) \ 2, area.Right - margin - size.Width}
+        Dim y() As Integer = {area.Top + margin, area.Top + (area.Height - size.Height) \ 2, area.Bottom - margin - size.Height}
+        Return New Rectangle(New Point(x(position Mod 3), y(position \ 3)), size)
+    End Function
+
+    ''' <summary>
     ''' Lets the user pick a colour, starting from the given one; Cancel keeps it.
     ''' </summary>
     Public Function GetColor(ByVal color As Color) As Color
@@ -220,10 +231,14 @@ Public Module Tools
         End Function
     End Class
 
+    ''' <summary>
+    ''' The system's sounds. Mono's player spins forever where there is no sound card, so they play
+    ''' on Windows only.
+    ''' </summary>
     Public Class PlaySound
         Public Shared Sub Question()
             Try
-                Media.SystemSounds.Question.Play()
+                If Environment.OSVersion.Platform = PlatformID.Win32NT Then Media.SystemSounds.Question.Play()
             Catch ex As Exception
                 log(ex.ToString)
             End Try
@@ -231,7 +246,7 @@ Public Module Tools
 
         Public Shared Sub convertComplete()
             Try
-                Media.SystemSounds.Asterisk.Play()
+                If Environment.OSVersion.Platform = PlatformID.Win32NT Then Media.SystemSounds.Asterisk.Play()
             Catch ex As Exception
                 log(ex.ToString)
             End Try

@@ -23,6 +23,25 @@ Public Class editRecordRegion
     Private _linePointHighLightList As List(Of Point)
     Private _drawCursor As Cursor
 
+    ''' <summary>
+    ''' The editor over recordRect (screen coordinates), drawing with the control bar's tools and
+    ''' colour selector; it starts transparent, StartPaint and StopPaint follow the bar's toggle.
+    ''' </summary>
+    Public Sub New(ByVal recordRect As Rectangle, ByVal drawToolsControl As DrawToolsRecord, ByVal colorSelector As ColorSelector, ByVal controlBar As frmControlBar)
+        InitializeComponent()
+        _recordRect = recordRect
+        ' The whole form is the drawing area.
+        _selectedImageRect = New Rectangle(Point.Empty, recordRect.Size)
+        _drawToolsControl = drawToolsControl
+        _colorSelector = colorSelector
+        _controlBar = controlBar
+        _drawCursor = Var.CursorDraw
+        ' OnLoad places the form (Mono would centre it after Load otherwise).
+        Me.StartPosition = FormStartPosition.Manual
+        ChangeLanguageText()
+        Init()
+    End Sub
+
     Private Sub ChangeLanguageText()
         Me.Text = App.Name
         Me.Icon = My.Resources.logo
@@ -422,7 +441,9 @@ Public Class editRecordRegion
 
     Private Sub AddOperate(ByVal currentPoint As Point)
         Try
-            If Not _selectedImageRect.Contains(_mouseDownPoint) Then
+            ' An empty _mouseDownPoint means no press started a mark (as in DrawTools), e.g. the
+            ' click that only ended a text entry.
+            If _mouseDownPoint.IsEmpty OrElse Not _selectedImageRect.Contains(_mouseDownPoint) Then
                 Return
             End If
             Dim drawColor As Color = Me.SelectedColor
@@ -605,7 +626,8 @@ Public Class editRecordRegion
         canInput = True
     End Sub
     Private previousText As String
-    Private canInput As Boolean
+    ' Typing is allowed until TextBoxTextChanged blocks it at the bottom edge.
+    Private canInput As Boolean = True
 
     Private Sub TextBoxLostFocus(ByVal sender As Object, ByVal e As EventArgs)
         If textBox.Visible Then

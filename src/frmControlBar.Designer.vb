@@ -27,7 +27,11 @@ Partial Class frmControlBar
         Me.lblTime = New System.Windows.Forms.Label
         Me.btnPause = New System.Windows.Forms.Button
         Me.btnStop = New System.Windows.Forms.Button
+        Me.btnEdit = New System.Windows.Forms.Button
+        Me.drawToolsRecord = New ScreenRecordingSuite.DrawToolsRecord
+        Me.colorSelector = New ScreenRecordingSuite.ColorSelector
         Me.timerElapsed = New System.Windows.Forms.Timer(Me.components)
+        Me.btnWebcam = New System.Windows.Forms.Button
         Me.p.ContainerPanel.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -40,6 +44,9 @@ Partial Class frmControlBar
         Me.p.ContainerPanel.Controls.Add(Me.lblTime)
         Me.p.ContainerPanel.Controls.Add(Me.btnPause)
         Me.p.ContainerPanel.Controls.Add(Me.btnStop)
+        Me.p.ContainerPanel.Controls.Add(Me.btnEdit)
+        Me.p.ContainerPanel.Controls.Add(Me.drawToolsRecord)
+        Me.p.ContainerPanel.Controls.Add(Me.colorSelector)
         Me.p.ContainerPanel.Dock = System.Windows.Forms.DockStyle.Fill
         Me.p.ContainerPanel.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.p.ContainerPanel.Location = New System.Drawing.Point(0, 24)
@@ -50,6 +57,7 @@ Partial Class frmControlBar
         Me.p.ContainFormCanClose = True
         Me.p.ContainFormCanMove = True
         Me.p.ContainFormHideInsteadOfClose = True
+        Me.p.Controls.Add(Me.btnWebcam)
         Me.p.Dock = System.Windows.Forms.DockStyle.Fill
         Me.p.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.p.HelpBox = False
@@ -94,6 +102,42 @@ Partial Class frmControlBar
         Me.btnStop.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         Me.btnStop.UseVisualStyleBackColor = True
         '
+        'btnEdit
+        '
+        Me.btnEdit.Location = New System.Drawing.Point(94, 3)
+        Me.btnEdit.Name = "btnEdit"
+        Me.btnEdit.Size = New System.Drawing.Size(52, 24)
+        Me.btnEdit.TabIndex = 3
+        Me.btnEdit.Text = "Draw"
+        Me.btnEdit.UseVisualStyleBackColor = True
+        '
+        'drawToolsRecord
+        '
+        Me.drawToolsRecord.Location = New System.Drawing.Point(0, 30)
+        Me.drawToolsRecord.Name = "drawToolsRecord"
+        Me.drawToolsRecord.Size = New System.Drawing.Size(338, 26)
+        Me.drawToolsRecord.TabIndex = 4
+        Me.drawToolsRecord.Visible = False
+        '
+        'colorSelector
+        '
+        Me.colorSelector.Location = New System.Drawing.Point(0, 56)
+        Me.colorSelector.Name = "colorSelector"
+        Me.colorSelector.Size = New System.Drawing.Size(338, 41)
+        Me.colorSelector.TabIndex = 5
+        Me.colorSelector.Visible = False
+        '
+        'btnWebcam
+        '
+        Me.btnWebcam.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.btnWebcam.Location = New System.Drawing.Point(228, 1)
+        Me.btnWebcam.Name = "btnWebcam"
+        Me.btnWebcam.Size = New System.Drawing.Size(80, 22)
+        Me.btnWebcam.TabIndex = 6
+        Me.btnWebcam.Text = "Web cam"
+        Me.btnWebcam.UseVisualStyleBackColor = True
+        Me.btnWebcam.Visible = False
+        '
         'timerElapsed
         '
         Me.timerElapsed.Enabled = True
@@ -122,4 +166,8 @@ Partial Class frmControlBar
     Friend WithEvents btnPause As System.Windows.Forms.Button
     Friend WithEvents btnStop As System.Windows.Forms.Button
     Friend WithEvents timerElapsed As System.Windows.Forms.Timer
+    Friend WithEvents btnWebcam As System.Windows.Forms.Button
+    Friend WithEvents btnEdit As System.Windows.Forms.Button
+    Friend WithEvents drawToolsRecord As ScreenRecordingSuite.DrawToolsRecord
+    Friend WithEvents colorSelector As ScreenRecordingSuite.ColorSelector
 End Class

@@ -1,6 +1,6 @@
 ''' <summary>
-''' The recording's control bar: elapsed time, pause/resume and stop. It acts on ScreenRecording
-''' and follows its events; it closes when the recording stops.
+''' The recording's control bar: elapsed time, pause/resume, stop and the drawing editor's toggle.
+''' It acts on ScreenRecording and follows its events; it closes when the recording stops.
 ''' </summary>
 Public Class frmControlBar
 
@@ -9,6 +9,8 @@ Public Class frmControlBar
         Me.p.Text = App.Name
         Me.Icon = My.Resources.logo
         btnStop.Text = Lang.mainStop
+        btnWebcam.Text = Lang.mainRecordWebcam
+        btnEdit.Text = Lang.editorDraw
         ShowStatus()
     End Sub
 
@@ -66,7 +68,84 @@ Public Class frmControlBar
         ScreenRecording.StopRecording()
     End Sub
 
+    Private _editor As editRecordRegion
+
+    ''' <summary>
+    ''' Opens the drawing editor over the recorded area, the bar growing to show the draw tools and
+    ''' the colour selector; or closes it, the marks going with it and the bar shrinking again.
+    ''' </summary>
+    Public Sub toggleEditor()
+        Try
+            If _editor Is Nothing Then _editor = New editRecordRegion(ScreenRecording.CaptureRect, drawToolsRecord, colorSelector, Me)
+            Dim open As Boolean = Not _editor.Visible
+            drawToolsRecord.Visible = open
+            colorSelector.Visible = open
+            Dim bottom As Integer = Me.Bottom
+            Me.Height = If(open, Var.ControlBarNormalHeight, Var.ControlBarMinimizedHieght)
+            ' Above the area (or at the foot of the screen) the bar grows upward.
+            If Me.Top < ScreenRecording.CaptureRect.Top OrElse Me.Bottom > Var.screenHeight Then Me.Top = bottom - Me.Height
+            If open Then
+                ' The editor takes its picture of the area before it shows.
+                _editor.StartPaint()
+                _editor.Show()
+                Me.Show()
+                Me.BringToFront()
+                _editor.Focus()
+            Else
+                _editor.StopPaint()
+                _editor.Hide()
+            End If
+        Catch ex As Exception
+            log(ex.ToString)
+        End Try
+    End Sub
+
+    Private Sub btnEdit_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnEdit.Click, drawToolsRecord.EventButtonExitClick
+        toggleEditor()
+    End Sub
+
+    Private _webcamEdit As frmWebcamEdit
+
+    ''' <summary>
+    ''' The edit popup of a webcam recording: once set, the bar's Web cam button (in its caption)
+    ''' shows the popup under the bar (beside it without room below), or hides it again.
+    ''' </summary>
+    Public Property webcamEdit As frmWebcamEdit
+        Get
+            Return _webcamEdit
+        End Get
+        Set(ByVal value As frmWebcamEdit)
+            _webcamEdit = value
+            btnWebcam.Visible = value IsNot Nothing
+        End Set
+    End Property
+
+    Private Sub btnWebcam_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnWebcam.Click
+        Try
+            If _webcamEdit Is Nothing Then Exit Sub
+            If _webcamEdit.Visible Then
+                _webcamEdit.Hide()
+                Exit Sub
+            End If
+            Dim w As Integer = _webcamEdit.Width
+            Dim h As Integer = _webcamEdit.Height
+            If Me.Bottom + h <= Var.screenHeight Then
+                ' The popup's pointer (its top middle) points at the button.
+                Dim button As Rectangle = btnWebcam.RectangleToScreen(btnWebcam.ClientRectangle)
+                _webcamEdit.Location = New Point(Math.Max(0, Math.Min(button.Left + button.Width \ 2 - w \ 2, Var.screenWidth - w)), Me.Bottom)
+            Else
+                ' No room below: beside the bar (right, else left), kept on the screen.
+                _webcamEdit.Location = New Point(If(Me.Right + w <= Var.screenWidth, Me.Right, Math.Max(0, Me.Left - w)), Math.Max(0, Math.Min(Me.Top, Var.screenHeight - h)))
+            End If
+            _webcamEdit.TopMost = True
+            _webcamEdit.Show()
+        Catch ex As Exception
+            log(ex.ToString)
+        End Try
+    End Sub
+
     Private Sub frmControlBar_Disposed(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Disposed
+        If _editor IsNot Nothing Then _editor.Dispose()
         RemoveHandler Lang.LanguageChanged, AddressOf ChangeLanguageText
         RemoveHandler ScreenRecording.eventRecording, AddressOf ShowStatus
         RemoveHandler ScreenRecording.eventPaused, AddressOf ShowStatus

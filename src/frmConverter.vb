@@ -91,6 +91,11 @@ Public Class frmConverter
         End Using
     End Sub
 
+    Private Sub frmConverter_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
+        ctlGettingStarted.Bounds = lvConvertList.Bounds
+        ShowButtons()
+    End Sub
+
     ''' <summary>The getting-started steps take the list's place while it is empty.</summary>
     Private Sub ShowButtons() Handles lvConvertList.SelectedIndexChanged
         ctlGettingStarted.Visible = lvConvertList.Items.Count = 0

@@ -203,6 +203,8 @@ Partial Public Class frmMain
 
 #Region "Recording"
     Private _regionBox As frmRegionBox
+    Private _webcam As frmOverlayWebcam
+    Private _webcamEdit As frmWebcamEdit
     Private _controlBar As frmControlBar
     Private _closed As Boolean
 
@@ -228,6 +230,10 @@ Partial Public Class frmMain
 
     Private Sub toolRegion_Click(ByVal sender As Object, ByVal e As EventArgs) Handles toolRecord.ButtonClick, toolRegion.Click
         RecordSelectedArea(ScreenRecording.recordingType.region)
+    End Sub
+
+    Private Sub toolWebcam_Click(ByVal sender As Object, ByVal e As EventArgs) Handles toolWebcam.Click
+        RecordSelectedArea(ScreenRecording.recordingType.webcam)
     End Sub
 
     Private Sub toolAroundMouse_Click(ByVal sender As Object, ByVal e As EventArgs) Handles toolAroundMouse.Click
@@ -272,7 +278,11 @@ Partial Public Class frmMain
         Using tips As New frmRecordingTips(type)
             Dim result As DialogResult = tips.ShowDialog()
             If result = DialogResult.Yes Then
-                If type = ScreenRecording.recordingTipsType.fullscreenOnly Then Config.tipsFullscreenShow = False Else Config.tipsHotkeyShow = False
+                Select Case type
+                    Case ScreenRecording.recordingTipsType.fullscreenOnly : Config.tipsFullscreenShow = False
+                    Case ScreenRecording.recordingTipsType.webcam : Config.tipsWebcamShow = False
+                    Case Else : Config.tipsHotkeyShow = False
+                End Select
             End If
             Return result = DialogResult.Yes OrElse result = DialogResult.No
         End Using
@@ -284,7 +294,13 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub StartScreenRecording(ByVal type As ScreenRecording.recordingType, ByVal area As Rectangle)
         Try
-            If type <> ScreenRecording.recordingType.fullScreen AndAlso Config.hotkeyEnabled AndAlso Config.tipsHotkeyShow Then
+            ' The webcam notice tells the hotkeys too, so it stands for the hotkey notice.
+            If type = ScreenRecording.recordingType.webcam AndAlso Config.tipsWebcamShow Then
+                If Not ShowRecordingTips(ScreenRecording.recordingTipsType.webcam) Then
+                    ShowMainWindow()
+                    Exit Sub
+                End If
+            ElseIf type <> ScreenRecording.recordingType.fullScreen AndAlso Config.hotkeyEnabled AndAlso Config.tipsHotkeyShow Then
                 If Not ShowRecordingTips(ScreenRecording.recordingTipsType.hotKey) Then
                     ShowMainWindow()
                     Exit Sub
@@ -313,6 +329,7 @@ Partial Public Class frmMain
                 _controlBar.Location = New Point(Var.screenWidth - _controlBar.Width, Var.screenHeight - _controlBar.Height)
                 If _allHotkeys.Count = 0 Then _controlBar.Show()
             End If
+            If type = ScreenRecording.recordingType.webcam Then StartWebcam()
             timerRecording.Enabled = (type = ScreenRecording.recordingType.aroundMouse)
         Catch ex As Exception
             log(ex.ToString)
@@ -334,9 +351,37 @@ Partial Public Class frmMain
             _regionBox = Nothing
         End If
         _controlBar = Nothing
+        StopWebcam()
         ' Shown first: Mono drops the list's header when a row is added while it is hidden.
         If Not _closed Then ShowMainWindow()
         AddRecording(ScreenRecording.OutputFile)
+    End Sub
+
+    ''' <summary>
+    ''' A webcam recording: the webcam window in the recorded area, and its edit popup behind the
+    ''' control bar's Web cam button; what the popup holds goes onto the webcam picture.
+    ''' </summary>
+    Private Sub StartWebcam()
+        Try
+            _webcamEdit = New frmWebcamEdit()
+            _controlBar.webcamEdit = _webcamEdit
+            _webcam = New frmOverlayWebcam(ScreenRecording.CaptureRect)
+            _webcam.webcamEdit = _webcamEdit
+            _webcam.Show()
+        Catch ex As Exception
+            log(ex.ToString)
+        End Try
+    End Sub
+
+    ''' <summary>The webcam window first: its camera stops before the popup it draws from goes.</summary>
+    Private Sub StopWebcam()
+        If _webcam IsNot Nothing Then _webcam.Close()
+        _webcam = Nothing
+        If _webcamEdit IsNot Nothing Then
+            _webcamEdit.Close()
+            _webcamEdit.Dispose()
+        End If
+        _webcamEdit = Nothing
     End Sub
 
     Private Sub HideMainWindow()
@@ -537,7 +582,7 @@ Partial Public Class frmMain
                 Case HotkeyStop
                     ScreenRecording.StopRecording()
                 Case HotkeyEditToggle
-                    If _controlBar IsNot Nothing Then _controlBar.Visible = Not _controlBar.Visible
+                    If _controlBar IsNot Nothing Then _controlBar.toggleEditor()
             End Select
         End If
         MyBase.WndProc(m)

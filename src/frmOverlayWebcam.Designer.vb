@@ -44,6 +44,7 @@ Partial Class frmOverlayWebcam
         'cameraPlayer
         '
         Me.cameraPlayer.BackColor = System.Drawing.Color.Black
+        Me.cameraPlayer.ContextMenuStrip = Me.cms
         Me.cameraPlayer.Cursor = System.Windows.Forms.Cursors.SizeAll
         Me.cameraPlayer.Dock = System.Windows.Forms.DockStyle.Fill
         Me.cameraPlayer.ForeColor = System.Drawing.Color.White

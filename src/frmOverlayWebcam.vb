@@ -108,6 +108,7 @@ Public Class frmOverlayWebcam
             Dim y As Integer = recordRect.Bottom - Me.Height - ScreenRecording.RegionBolderWidth
             Me.Location = New Point(x, y)
 
+            If videoSource Is Nothing Then Throw New InvalidOperationException(Lang.webcamNotFound)
             If videoSource.VideoCapabilities IsNot Nothing AndAlso videoSource.VideoCapabilities.Length > 0 Then
                 StartCameras()
             End If
@@ -249,8 +250,14 @@ Public Class frmOverlayWebcam
 #Region "Move Form"
     Private mouse_down As Boolean = False
     Private mouse_offset As Point
+    Private mouse_sizing As Boolean = False
+    Private Sub frmMain_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        mouse_down = True
+        mouse_offset = e.Location
+    End Sub
     Private Sub frmMain_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cameraPlayer.MouseUp
         mouse_down = False
+        mouse_sizing = False
     End Sub
     Private mouse_resize As Boolean = False
     Private Sub frmMain_MouseMove(ByVal Sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cameraPlayer.MouseMove
@@ -258,6 +265,10 @@ Public Class frmOverlayWebcam
             mouse_resize = False
 
             Dim mouse_pos As Point = Me.PointToScreen(e.Location)
+            If mouse_sizing Then
+                Me.Size = New Size(mouse_pos.X - Me.Left, mouse_pos.Y - Me.Top)
+                Return
+            End If
 
             Dim mouse_rect As Rectangle = Me.RectangleToScreen(Me.DisplayRectangle)
             Dim grip_size As Integer = HTLEFT
@@ -272,11 +283,16 @@ Public Class frmOverlayWebcam
                 If mouse_down Then
                     If e.Button = MouseButtons.Left Or e.Button = MouseButtons.Right Then
 
-                        ReleaseCapture()
-                        ' 61448 is &HF008, which is SC_SIZE combined with the bottom-right edge
-                        ' code, so the system starts a corner resize. ReleaseCapture must come
-                        ' first because the player holds the mouse capture from the button press.
-                        SendMessage(Me.Handle, WM_SYSCOMMAND, 61448, 0)
+                        Try
+                            ReleaseCapture()
+                            ' 61448 is &HF008, which is SC_SIZE combined with the bottom-right edge
+                            ' code, so the system starts a corner resize. ReleaseCapture must come
+                            ' first because the player holds the mouse capture from the button press.
+                            SendMessage(Me.Handle, WM_SYSCOMMAND, 61448, 0)
+                        Catch ex As Exception
+                            ' No user32 (Mono): the corner follows the pointer until the button is up.
+                            mouse_sizing = True
+                        End Try
                         Return
 
                     End If
@@ -293,11 +309,11 @@ Public Class frmOverlayWebcam
 
                     ' The left and top are clamped first, and then the right and bottom. If the
                     ' window is larger than the area, the right and bottom clamps win.
-                    If mousePos.X <= (Me.recordRect.X - ScreenRecording.RegionBolderWidth) Then
+                    If mousePos.X <= (Me.recordRect.X + ScreenRecording.RegionBolderWidth) Then
                         mousePos.X = Me.recordRect.X + ScreenRecording.RegionBolderWidth
                     End If
 
-                    If mousePos.Y <= (Me.recordRect.Y - ScreenRecording.RegionBolderWidth) Then
+                    If mousePos.Y <= (Me.recordRect.Y + ScreenRecording.RegionBolderWidth) Then
                         mousePos.Y = Me.recordRect.Y + ScreenRecording.RegionBolderWidth
                     End If
 
@@ -316,6 +332,30 @@ Public Class frmOverlayWebcam
         Catch ex As Exception
         End Try
 
+    End Sub
+#End Region
+
+#Region "Move To Menu"
+    ''' <summary>The right-click menu's Move to… items: that side's middle or that corner of the area.</summary>
+    Private Sub MoveTo_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MoveToTopToolStripMenuItem.Click, MoveToRightToolStripMenuItem.Click, MoveToLeftToolStripMenuItem.Click, MoveToBottomToolStripMenuItem.Click, MoveToTopLeftToolStripMenuItem.Click, MoveToTopRightToolStripMenuItem.Click, MoveToBottomLeftToolStripMenuItem.Click, MoveToBottomRightToolStripMenuItem.Click
+        Dim positions As New Dictionary(Of Object, Var.Position) From {
+            {MoveToTopToolStripMenuItem, Var.Position.Top}, {MoveToRightToolStripMenuItem, Var.Position.Right},
+            {MoveToLeftToolStripMenuItem, Var.Position.Left}, {MoveToBottomToolStripMenuItem, Var.Position.Bottom},
+            {MoveToTopLeftToolStripMenuItem, Var.Position.TopLeft}, {MoveToTopRightToolStripMenuItem, Var.Position.TopRight},
+            {MoveToBottomLeftToolStripMenuItem, Var.Position.BottomLeft}, {MoveToBottomRightToolStripMenuItem, Var.Position.BottomRight}}
+        Me.Location = Tools.PositionRectangle(recordRect, Me.Size, positions(sender), ScreenRecording.RegionBolderWidth).Location
+    End Sub
+#End Region
+
+#Region "Webcam Edit"
+    ''' <summary>The edit popup whose text, image and effect go onto every camera picture.</summary>
+    Public Property webcamEdit As frmWebcamEdit
+
+    Private Sub cameraPlayer_NewFrame(ByVal sender As Object, ByRef image As Bitmap) Handles cameraPlayer.NewFrame
+        If webcamEdit Is Nothing Then Exit Sub
+        Dim frame As Bitmap = image
+        image = webcamEdit.DrawOn(frame)
+        If image IsNot frame Then frame.Dispose()
     End Sub
 #End Region
 #End Region

@@ -327,4 +327,57 @@ Public Class frmWebcamEdit
             Tools.log(ex.ToString)
         End Try
     End Sub
+
+#Region "Drawing onto the webcam picture"
+    Private Const DrawMargin As Integer = 4
+
+    ''' <summary>
+    ''' The text with its placeholders replaced by the time: %shortTime% (hours and minutes),
+    ''' %longTime% (with seconds) and %fullTime% (date and time).
+    ''' </summary>
+    Public Shared Function replaceTimePlaceholders(ByVal text As String, ByVal time As Date) As String
+        Return text.Replace("%shortTime%", time.ToShortTimeString).Replace("%longTime%", time.ToLongTimeString).Replace("%fullTime%", time.ToString)
+    End Function
+
+    ''' <summary>
+    ''' Puts what the popup holds onto a camera picture: the effect first, then the image and the
+    ''' text (placeholders replaced by the current time) at their positions. Returns the picture
+    ''' drawn on, a new one when an effect was applied.
+    ''' </summary>
+    Public Function DrawOn(ByVal frame As Bitmap) As Bitmap
+        Dim result As Bitmap = frame
+        Try
+            If _webcamFilter <> "None" Then
+                Dim processed As Image = ImageProcessor.processImage(frame, _webcamFilter)
+                If processed IsNot Nothing Then result = processed
+            End If
+            Dim area As New Rectangle(Point.Empty, result.Size)
+            Using g As Graphics = Graphics.FromImage(result)
+                Dim image As Bitmap = _webcamImage
+                If image IsNot Nothing Then
+                    ' A large image (from a file) is made to fit half the picture.
+                    Dim scale As Double = Math.Min(1, Math.Min(area.Width / 2 / image.Width, area.Height / 2 / image.Height))
+                    Dim size As New Size(CInt(image.Width * scale), CInt(image.Height * scale))
+                    g.DrawImage(image, Tools.PositionRectangle(area, size, webcamPositionImage, DrawMargin))
+                End If
+                Dim text As String = replaceTimePlaceholders(_webcamText, Now)
+                If text.Trim <> "" Then
+                    Dim font As Font = _webcamFont
+                    Dim r As Rectangle = Tools.PositionRectangle(area, Drawing.Size.Ceiling(g.MeasureString(text, font)), webcamPositionText, DrawMargin)
+                    If Not _webcamTextBackcolor.IsEmpty Then
+                        Using back As New SolidBrush(_webcamTextBackcolor)
+                            g.FillRectangle(back, r)
+                        End Using
+                    End If
+                    Using fore As New SolidBrush(_webcamTextForecolor)
+                        g.DrawString(text, font, fore, r.Location)
+                    End Using
+                End If
+            End Using
+        Catch ex As Exception
+            Tools.log(ex.ToString)
+        End Try
+        Return result
+    End Function
+#End Region
 End Class

@@ -293,7 +293,7 @@ Namespace My
         End Property
 
         <Global.System.Configuration.UserScopedSettingAttribute()> _
-        <Global.System.Configuration.DefaultSettingValueAttribute("80")> _
+        <Global.System.Configuration.DefaultSettingValueAttribute("8")> _
         Public Property PlayerVolume() As Integer
             Get
                 Return CType(Me("PlayerVolume"), Integer)

@@ -40,6 +40,27 @@ Public Class CapturerClass
     ''' <summary>Text drawn in red on every frame (none when empty).</summary>
     Public Property OverlayingRedTextCaption As String = ""
 
+    ''' <summary>
+    ''' The webcams: there is no camera here, so these are the stand-in cameras that the AForge
+    ''' stand-in lists too, named by STANDIN_WEBCAMS (";" between names; unset: "Stand-in
+    ''' Webcam"; ";" alone: none).
+    ''' </summary>
+    Public ReadOnly Property WebCamCount As Integer
+        Get
+            Return WebCamNames().Length
+        End Get
+    End Property
+
+    Public Function GetWebCamName(ByVal index As Integer) As String
+        Return WebCamNames()(index)
+    End Function
+
+    Private Shared Function WebCamNames() As String()
+        Dim names As String = Environment.GetEnvironmentVariable("STANDIN_WEBCAMS")
+        If names Is Nothing Then Return New String() {"Stand-in Webcam"}
+        Return names.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
+    End Function
+
     ''' <summary>Starts capturing.</summary>
     Public Sub Run()
         _pieces.Clear()

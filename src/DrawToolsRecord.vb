@@ -1,0 +1,158 @@
+Imports System.ComponentModel
+Imports System.Drawing.Drawing2D
+
+''' <summary>
+''' The drawing toolbar of the recording editor (on the control bar): the drawing tools (drawn in
+''' the selected colour), undo, clear and exit. Every button event passes the tool strip as sender.
+''' </summary>
+Public Class DrawToolsRecord
+
+#Region "Events"
+    Public Event EventButtonExitClick As EventHandler
+    Public Event EventButtonRedoClick As EventHandler
+    ''' <summary>
+    ''' Raised after a tool button was toggled; DrawStyle holds the new tool (None when the checked
+    ''' tool was clicked again).
+    ''' </summary>
+    Public Event EventButtonDrawStyleClick As EventHandler
+    Public Event EventButtonClearClick As EventHandler
+#End Region
+
+    Private _drawStyle As DrawStyle = DrawStyle.None
+    Private _selectedColor As Color = Color.Red
+    Private _toolButtons As Dictionary(Of ToolStripButton, DrawStyle)
+
+    Public Sub New()
+        Me.InitializeComponent()
+        Init()
+    End Sub
+
+    Private Sub Init()
+        Try
+            _toolButtons = New Dictionary(Of ToolStripButton, DrawStyle) From {
+                {buttonRectangle, DrawStyle.Rectangle}, {buttonEllipse, DrawStyle.Ellipse},
+                {buttonArrow, DrawStyle.Arrow}, {buttonText, DrawStyle.Text},
+                {buttonLine, DrawStyle.Line}, {buttonHighLight, DrawStyle.HighLight}}
+            ChangeLanguageText()
+            AddHandler Lang.LanguageChanged, AddressOf ChangeLanguageText
+            AddHandler Me.Disposed, Sub() RemoveHandler Lang.LanguageChanged, AddressOf ChangeLanguageText
+            UpdateToolImages()
+        Catch ex As Exception
+            Tools.log(ex.ToString())
+        End Try
+    End Sub
+
+    Private Sub ChangeLanguageText()
+        buttonRectangle.Text = "Rectangle"
+        buttonEllipse.Text = "Ellipse"
+        buttonArrow.Text = "Arrow"
+        buttonText.Text = Lang.editorText
+        buttonLine.Text = "Pen"
+        buttonHighLight.Text = "Highlight"
+        buttonRedo.Text = Lang.editorUndo
+        buttonClear.Text = Lang.btnClear
+        buttonExit.Text = Lang.btnClose
+    End Sub
+
+#Region "Properties"
+    <Browsable(False), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)> _
+    Public ReadOnly Property DrawStyle As DrawStyle
+        Get
+            Return _drawStyle
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' The drawing colour; the tool buttons are drawn in it.
+    ''' </summary>
+    <DefaultValue(GetType(Color), "Red")> _
+    Public Property SelectedColor As Color
+        Get
+            Return _selectedColor
+        End Get
+        Set(value As Color)
+            If value = _selectedColor Then Return
+            _selectedColor = value
+            UpdateToolImages()
+        End Set
+    End Property
+#End Region
+
+#Region "Buttons"
+    Private Sub ToolButtonClick(sender As Object, e As EventArgs) Handles buttonRectangle.Click, buttonEllipse.Click, buttonArrow.Click, buttonText.Click, buttonLine.Click, buttonHighLight.Click
+        Try
+            Dim style As DrawStyle = _toolButtons(DirectCast(sender, ToolStripButton))
+            ' Clicking the checked tool again turns drawing off.
+            If style = _drawStyle Then style = DrawStyle.None
+            _drawStyle = style
+            For Each button As ToolStripButton In _toolButtons.Keys
+                button.Checked = (_toolButtons(button) = style)
+            Next
+        Catch ex As Exception
+            Tools.log(ex.ToString())
+        End Try
+        RaiseEvent EventButtonDrawStyleClick(toolStrip, e)
+    End Sub
+
+    Private Sub buttonRedo_Click(sender As Object, e As EventArgs) Handles buttonRedo.Click
+        RaiseEvent EventButtonRedoClick(toolStrip, e)
+    End Sub
+
+    Private Sub buttonClear_Click(sender As Object, e As EventArgs) Handles buttonClear.Click
+        RaiseEvent EventButtonClearClick(toolStrip, e)
+    End Sub
+
+    Private Sub buttonExit_Click(sender As Object, e As EventArgs) Handles buttonExit.Click
+        RaiseEvent EventButtonExitClick(toolStrip, e)
+    End Sub
+#End Region
+
+    ''' <summary>
+    ''' Draws each tool's 16x16 picture in the selected colour.
+    ''' </summary>
+    Private Sub UpdateToolImages()
+        Try
+            For Each button As ToolStripButton In _toolButtons.Keys
+                Dim old As Image = button.Image
+                button.Image = MakeToolImage(_toolButtons(button))
+                If old IsNot Nothing Then old.Dispose()
+            Next
+        Catch ex As Exception
+            Tools.log(ex.ToString())
+        End Try
+    End Sub
+
+    Private Function MakeToolImage(style As DrawStyle) As Bitmap
+        Dim bmp As New Bitmap(16, 16)
+        Using g As Graphics = Graphics.FromImage(bmp)
+            g.SmoothingMode = SmoothingMode.AntiAlias
+            Using pen As New Pen(_selectedColor, 2)
+                Select Case style
+                    Case DrawStyle.Rectangle
+                        g.DrawRectangle(pen, 2, 3, 12, 10)
+                    Case DrawStyle.Ellipse
+                        g.DrawEllipse(pen, 1, 3, 14, 10)
+                    Case DrawStyle.Arrow
+                        pen.CustomEndCap = New AdjustableArrowCap(3, 3, True)
+                        g.DrawLine(pen, 2, 14, 13, 3)
+                    Case DrawStyle.Text
+                        Using font As New Font(FontFamily.GenericSansSerif, 10, FontStyle.Bold, GraphicsUnit.Pixel)
+                            Using brush As New SolidBrush(_selectedColor)
+                                Using sf As New StringFormat() With {.Alignment = StringAlignment.Center, .LineAlignment = StringAlignment.Center}
+                                    g.DrawString("A", font, brush, New RectangleF(0, 0, 16, 16), sf)
+                                End Using
+                            End Using
+                        End Using
+                    Case DrawStyle.Line
+                        g.DrawLines(pen, New Point() {New Point(1, 12), New Point(5, 5), New Point(9, 11), New Point(14, 3)})
+                    Case DrawStyle.HighLight
+                        Using highLight As New Pen(Color.FromArgb(Var.highLightColorAlpha, _selectedColor), 6)
+                            g.DrawLine(highLight, 1, 9, 15, 9)
+                        End Using
+                End Select
+            End Using
+        End Using
+        Return bmp
+    End Function
+
+End Class
