@@ -1,5 +1,4 @@
 Imports System.ComponentModel
-Imports System.Drawing.Drawing2D
 
 ''' <summary>
 ''' The drawing toolbar of the recording editor (on the control bar): the drawing tools (drawn in
@@ -114,45 +113,12 @@ Public Class DrawToolsRecord
         Try
             For Each button As ToolStripButton In _toolButtons.Keys
                 Dim old As Image = button.Image
-                button.Image = MakeToolImage(_toolButtons(button))
+                button.Image = DrawToolsScreenshot.MakeToolImage(_toolButtons(button), _selectedColor)
                 If old IsNot Nothing Then old.Dispose()
             Next
         Catch ex As Exception
             Tools.log(ex.ToString())
         End Try
     End Sub
-
-    Private Function MakeToolImage(style As DrawStyle) As Bitmap
-        Dim bmp As New Bitmap(16, 16)
-        Using g As Graphics = Graphics.FromImage(bmp)
-            g.SmoothingMode = SmoothingMode.AntiAlias
-            Using pen As New Pen(_selectedColor, 2)
-                Select Case style
-                    Case DrawStyle.Rectangle
-                        g.DrawRectangle(pen, 2, 3, 12, 10)
-                    Case DrawStyle.Ellipse
-                        g.DrawEllipse(pen, 1, 3, 14, 10)
-                    Case DrawStyle.Arrow
-                        pen.CustomEndCap = New AdjustableArrowCap(3, 3, True)
-                        g.DrawLine(pen, 2, 14, 13, 3)
-                    Case DrawStyle.Text
-                        Using font As New Font(FontFamily.GenericSansSerif, 10, FontStyle.Bold, GraphicsUnit.Pixel)
-                            Using brush As New SolidBrush(_selectedColor)
-                                Using sf As New StringFormat() With {.Alignment = StringAlignment.Center, .LineAlignment = StringAlignment.Center}
-                                    g.DrawString("A", font, brush, New RectangleF(0, 0, 16, 16), sf)
-                                End Using
-                            End Using
-                        End Using
-                    Case DrawStyle.Line
-                        g.DrawLines(pen, New Point() {New Point(1, 12), New Point(5, 5), New Point(9, 11), New Point(14, 3)})
-                    Case DrawStyle.HighLight
-                        Using highLight As New Pen(Color.FromArgb(Var.highLightColorAlpha, _selectedColor), 6)
-                            g.DrawLine(highLight, 1, 9, 15, 9)
-                        End Using
-                End Select
-            End Using
-        End Using
-        Return bmp
-    End Function
 
 End Class

@@ -225,7 +225,7 @@ Public Class DrawToolsScreenshot
         Try
             For Each button As ToolStripButton In _toolButtons.Keys
                 Dim old As Image = button.Image
-                button.Image = MakeToolImage(_toolButtons(button))
+                button.Image = MakeToolImage(_toolButtons(button), _selectedColor)
                 If old IsNot Nothing Then old.Dispose()
             Next
         Catch ex As Exception
@@ -233,11 +233,11 @@ Public Class DrawToolsScreenshot
         End Try
     End Sub
 
-    Private Function MakeToolImage(style As DrawStyle) As Bitmap
+    Friend Shared Function MakeToolImage(style As DrawStyle, color As Color) As Bitmap
         Dim bmp As New Bitmap(16, 16)
         Using g As Graphics = Graphics.FromImage(bmp)
             g.SmoothingMode = SmoothingMode.AntiAlias
-            Using pen As New Pen(_selectedColor, 2)
+            Using pen As New Pen(color, 2)
                 Select Case style
                     Case DrawStyle.Rectangle
                         g.DrawRectangle(pen, 2, 3, 12, 10)
@@ -248,7 +248,7 @@ Public Class DrawToolsScreenshot
                         g.DrawLine(pen, 2, 14, 13, 3)
                     Case DrawStyle.Text
                         Using font As New Font(FontFamily.GenericSansSerif, 10, FontStyle.Bold, GraphicsUnit.Pixel)
-                            Using brush As New SolidBrush(_selectedColor)
+                            Using brush As New SolidBrush(color)
                                 Dim sf As New StringFormat()
                                 sf.Alignment = StringAlignment.Center
                                 sf.LineAlignment = StringAlignment.Center
@@ -259,7 +259,7 @@ Public Class DrawToolsScreenshot
                     Case DrawStyle.Line
                         g.DrawLines(pen, New Point() {New Point(1, 12), New Point(5, 5), New Point(9, 11), New Point(14, 3)})
                     Case DrawStyle.HighLight
-                        Using highLight As New Pen(Color.FromArgb(Var.highLightColorAlpha, _selectedColor), 6)
+                        Using highLight As New Pen(Color.FromArgb(Var.highLightColorAlpha, color), 6)
                             g.DrawLine(highLight, 1, 9, 15, 9)
                         End Using
                 End Select
