@@ -80,13 +80,7 @@ Public Class DrawToolsRecord
 #Region "Buttons"
     Private Sub ToolButtonClick(sender As Object, e As EventArgs) Handles buttonRectangle.Click, buttonEllipse.Click, buttonArrow.Click, buttonText.Click, buttonLine.Click, buttonHighLight.Click
         Try
-            Dim style As DrawStyle = _toolButtons(DirectCast(sender, ToolStripButton))
-            ' Clicking the checked tool again turns drawing off.
-            If style = _drawStyle Then style = DrawStyle.None
-            _drawStyle = style
-            For Each button As ToolStripButton In _toolButtons.Keys
-                button.Checked = (_toolButtons(button) = style)
-            Next
+            _drawStyle = DrawToolsScreenshot.ToggleTool(_toolButtons, DirectCast(sender, ToolStripButton), _drawStyle)
         Catch ex As Exception
             Tools.log(ex.ToString())
         End Try
@@ -111,11 +105,7 @@ Public Class DrawToolsRecord
     ''' </summary>
     Private Sub UpdateToolImages()
         Try
-            For Each button As ToolStripButton In _toolButtons.Keys
-                Dim old As Image = button.Image
-                button.Image = DrawToolsScreenshot.MakeToolImage(_toolButtons(button), _selectedColor)
-                If old IsNot Nothing Then old.Dispose()
-            Next
+            DrawToolsScreenshot.DrawToolImages(_toolButtons, _selectedColor)
         Catch ex As Exception
             Tools.log(ex.ToString())
         End Try

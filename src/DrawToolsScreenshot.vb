@@ -156,14 +156,7 @@ Public Class DrawToolsScreenshot
 #Region "Buttons"
     Private Sub ToolButtonClick(sender As Object, e As EventArgs) Handles buttonRectangle.Click, buttonEllipse.Click, buttonArrow.Click, buttonText.Click, buttonLine.Click, buttonHighLight.Click
         Try
-            Dim clicked = DirectCast(sender, ToolStripButton)
-            Dim style As DrawStyle = _toolButtons(clicked)
-            ' Clicking the checked tool again turns drawing off.
-            If style = _currentDrawStyle Then style = DrawStyle.None
-            _currentDrawStyle = style
-            For Each button As ToolStripButton In _toolButtons.Keys
-                button.Checked = (_toolButtons(button) = style)
-            Next
+            _currentDrawStyle = ToggleTool(_toolButtons, DirectCast(sender, ToolStripButton), _currentDrawStyle)
         Catch ex As Exception
             Tools.log(ex.ToString())
         End Try
@@ -223,17 +216,34 @@ Public Class DrawToolsScreenshot
     ''' </summary>
     Private Sub UpdateToolImages()
         Try
-            For Each button As ToolStripButton In _toolButtons.Keys
-                Dim old As Image = button.Image
-                button.Image = MakeToolImage(_toolButtons(button), _selectedColor)
-                If old IsNot Nothing Then old.Dispose()
-            Next
+            DrawToolImages(_toolButtons, _selectedColor)
         Catch ex As Exception
             Tools.log(ex.ToString())
         End Try
     End Sub
 
-    Friend Shared Function MakeToolImage(style As DrawStyle, color As Color) As Bitmap
+    ''' <summary>
+    ''' Checks the clicked tool (or none when it was the checked one) and returns the new tool.
+    ''' </summary>
+    Friend Shared Function ToggleTool(toolButtons As Dictionary(Of ToolStripButton, DrawStyle), clicked As ToolStripButton, current As DrawStyle) As DrawStyle
+        Dim style As DrawStyle = toolButtons(clicked)
+        ' Clicking the checked tool again turns drawing off.
+        If style = current Then style = DrawStyle.None
+        For Each button As ToolStripButton In toolButtons.Keys
+            button.Checked = (toolButtons(button) = style)
+        Next
+        Return style
+    End Function
+
+    Friend Shared Sub DrawToolImages(toolButtons As Dictionary(Of ToolStripButton, DrawStyle), color As Color)
+        For Each button As ToolStripButton In toolButtons.Keys
+            Dim old As Image = button.Image
+            button.Image = MakeToolImage(toolButtons(button), color)
+            If old IsNot Nothing Then old.Dispose()
+        Next
+    End Sub
+
+    Private Shared Function MakeToolImage(style As DrawStyle, color As Color) As Bitmap
         Dim bmp As New Bitmap(16, 16)
         Using g As Graphics = Graphics.FromImage(bmp)
             g.SmoothingMode = SmoothingMode.AntiAlias

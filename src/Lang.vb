@@ -142,7 +142,6 @@ Public Class Lang
     Public Shared ReadOnly Property mainDeviceSound As String = "Device Sound"
     Public Shared ReadOnly Property mainBothSound As String = "Both System Sound and Device Sound"
     Public Shared ReadOnly Property mainOutput As String = "Output:"
-    Public Shared ReadOnly Property mainVersion As String = "Version: [#Version#]"
     Public Shared ReadOnly Property mainDeleteConfirm As String = "Delete the selected files from the disk?"
     Public Shared ReadOnly Property mainFileNotExist As String = "The file does not exist."
     Public Shared ReadOnly Property mainLatestVersion As String = "You are using the latest version of [#AppName#]."

@@ -1,4 +1,3 @@
-Imports System.IO
 Imports System.Text
 Imports System.Globalization
 Imports MediaInfoWrapper
@@ -45,12 +44,6 @@ Namespace Zenvitor
 
         ''' <summary>What the player printed (its answers to the time questions left out).</summary>
         Public ReadOnly Property LogOutputData As New StringBuilder
-
-        Public Shared ReadOnly Property PlayerPath As String
-            Get
-                Return Path.Combine(Path.GetDirectoryName(GetType(Mplayer).Assembly.Location), Var.MplayerName)
-            End Get
-        End Property
 
         ''' <summary>The last position the player told, in seconds.</summary>
         Public ReadOnly Property TimePosition As Double
@@ -144,7 +137,7 @@ Namespace Zenvitor
                 Dim args As String = Arguments
                 ' In a given window the picture is scaled to fill it; its owner keeps the aspect.
                 If WindowHandle <> IntPtr.Zero Then args = "-wid " & WindowHandle.ToInt64() & " -zoom -nokeepaspect " & args
-                Dim psi As New ProcessStartInfo(PlayerPath, args) With {
+                Dim psi As New ProcessStartInfo(ListItem.ProgramPath(Var.MplayerName), args) With {
                     .UseShellExecute = False,
                     .CreateNoWindow = True,
                     .RedirectStandardInput = True,

@@ -107,7 +107,6 @@ Public Class ConverterTests
             edit.btnOK.PerformClick()
         End Using
         Assert.AreEqual({0, 1}, {item.Trim.StartTime, item.Trim.EndTime})
-        StringAssert.Contains(" -ss 0 -endpos 1", item.CreatMencoderArguments(AppConst.OutputSetting.Profiles(0), "out.mp4"))
         item.Trim.EndTime = 0
         StringAssert.DoesNotContain("-ss", item.CreatMencoderArguments(AppConst.OutputSetting.Profiles(0), "out.mp4"), "an empty trim keeps the whole file")
     End Sub

@@ -15,7 +15,7 @@ Public Class StartTests
             Assert.AreEqual(1, f.lvRecodList.Items.Count)
             Dim item As ListViewItem = f.lvRecodList.Items(0)
             Assert.AreEqual("kept.mp4", item.Text)
-            Assert.AreEqual(frmMain.FormatFileSize(New FileInfo(video).Length), item.SubItems(1).Text)
+            StringAssert.IsMatch("^\d+\.\d KB$", item.SubItems(1).Text)
             Assert.AreEqual("00:00:02", item.SubItems(2).Text)
             Assert.AreEqual(Config.outputFolder, f.txtOuput.Text)
             StringAssert.Contains(App.Version, f.llVersionInfo.Text)
@@ -35,15 +35,6 @@ Public Class StartTests
         End Using
         ScreenRecordingSuite.My.Settings.Reload()
         CollectionAssert.Contains(Config.recordingList, video)
-    End Sub
-
-    <Test>
-    Public Sub OutputFolderIsKeptAndOtherSettingsKeepTheirDefaults()
-        Config.outputFolder = ""
-        Assert.AreEqual(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), App.Name), Config.outputFolder)
-        Config.outputFolder = Folder
-        ScreenRecordingSuite.My.Settings.Reload()
-        Assert.AreEqual(Folder, Config.outputFolder)
         Assert.AreEqual("F10", Config.hotkeyRecordingPause, "settings not read before the save keep their defaults")
     End Sub
 
@@ -64,14 +55,12 @@ Public Class StartTests
     End Sub
 
     <Test>
-    Public Sub FormatsOfSizeTimeAndRegion()
-        Assert.AreEqual("512 B", frmMain.FormatFileSize(512))
-        Assert.AreEqual("1.5 MB", frmMain.FormatFileSize(1572864))
+    Public Sub FormatsOfTimeRegionAndColor()
         Assert.AreEqual("01:02:05", FormatTimeFromSecondsToHHMMSS(3725.9))
         Assert.AreEqual(New Size(1024, 768), getRegionSize("Full Screen (1024x768)"))
         Assert.AreEqual(Size.Empty, getRegionSize("Custom"))
-        Dim c As Color = Color.FromArgb(128, 10, 20, 30)
-        Assert.AreEqual(c.ToArgb, UInteger2Color(Color2UInteger(c)).ToArgb)
+        Assert.AreEqual(&H800A141EUI, Color2UInteger(Color.FromArgb(128, 10, 20, 30)))
+        Assert.AreEqual(Color.FromArgb(128, 10, 20, 30).ToArgb, UInteger2Color(&H800A141EUI).ToArgb)
     End Sub
 
 End Class

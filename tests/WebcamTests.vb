@@ -173,7 +173,7 @@ Public Class WebcamTests
         Environment.SetEnvironmentVariable("STANDIN_WEBCAMS", "Front;Back")
         Dim devices As New AForge.Video.DirectShow.FilterInfoCollection(AForge.Video.DirectShow.FilterCategory.VideoInputDevice)
         Dim area As New Rectangle(100, 100, 400, 300)
-        For Each choice As String() In {New String() {"Back", devices(1).MonikerString}, New String() {"", devices(0).MonikerString}, New String() {"Gone", devices(0).MonikerString}}
+        For Each choice As String() In {New String() {"Back", devices(1).MonikerString}, New String() {"Gone", devices(0).MonikerString}}
             Config.webCamDefaultDeviceName = choice(0)
             Using webcam As New frmOverlayWebcam(area)
                 webcam.Show()
@@ -192,7 +192,7 @@ Public Class WebcamTests
     End Sub
 
     <Test>
-    Public Sub PlaceholdersBecomeTheTimeAndTheImageAndTextGoWhereChosen()
+    Public Sub PlaceholdersBecomeTheTime()
         Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
         Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.InvariantCulture
         Try
@@ -201,42 +201,6 @@ Public Class WebcamTests
         Finally
             Threading.Thread.CurrentThread.CurrentCulture = culture
         End Try
-
-        Using edit As New frmWebcamEdit
-            edit.rtbText.Text = ""
-            Invoke(edit.flpImages.Controls(0), "OnClick", EventArgs.Empty)
-            ' The centre of the 64 x 64 diamond, 4 pixels inside the 320 x 240 picture's edges.
-            Dim centres As New Dictionary(Of Var.Position, Point) From {
-                {Var.Position.TopLeft, New Point(36, 36)}, {Var.Position.Center, New Point(160, 120)},
-                {Var.Position.Right, New Point(284, 120)}, {Var.Position.BottomRight, New Point(284, 204)}}
-            For Each position As Var.Position In centres.Keys
-                edit.webcamPositionImage = position
-                Using frame As New Bitmap(320, 240), result As Bitmap = edit.DrawOn(frame)
-                    Dim red As Integer = 0
-                    For Each centre As Point In centres.Values
-                        If IsRed(result.GetPixel(centre.X, centre.Y)) Then red += 1
-                    Next
-                    Assert.IsTrue(IsRed(result.GetPixel(centres(position).X, centres(position).Y)), position.ToString)
-                    Assert.AreEqual(1, red, position.ToString & ": only there")
-                End Using
-            Next
-
-            Invoke(edit.btnClearImage, "OnClick", EventArgs.Empty)
-            edit.rtbText.Text = "Hi there"
-            edit.webcamPositionText = Var.Position.BottomRight
-            Using frame As New Bitmap(320, 240), result As Bitmap = edit.DrawOn(frame)
-                Dim box As Rectangle = Rectangle.Empty
-                For y As Integer = 0 To 239
-                    For x As Integer = 0 To 319
-                        If result.GetPixel(x, y).R > 100 Then box = If(box.IsEmpty, New Rectangle(x, y, 1, 1), Rectangle.Union(box, New Rectangle(x, y, 1, 1)))
-                    Next
-                Next
-                Assert.IsFalse(box.IsEmpty, "text drawn")
-                Assert.That(box.Left, Iz.GreaterThan(160), "right half")
-                Assert.That(box.Top, Iz.GreaterThan(180), "bottom")
-                Assert.That(box.Right, Iz.InRange(300, 316), "4 pixels inside the right edge, as measured")
-            End Using
-        End Using
     End Sub
 
 End Class

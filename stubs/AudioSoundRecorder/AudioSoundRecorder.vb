@@ -219,44 +219,26 @@ Public Enum enumRecorderStates
 End Enum
 
 Public Enum enumEncodingFormats
-    Noformat = 0
-    Wav
-    Mp3
-    Ogg
-    Aac
-    Wma
+    Mp3 = 2
 End Enum
 
 Public Enum enumMp3EncodeModes
     CBR = 0
-    VBR
-    ABR
-    Preset
-    Custom
 End Enum
 
 Public Enum enumMp3EncodePresets
     None = 0
-    Medium
-    Standard
-    Extreme
-    Insane
 End Enum
 
 Public Enum enumOggEncodeModes
     QualityBased = 0
-    BitrateBased
-    Custom
 End Enum
 
 ''' <summary>AAC encoding modes (QuailityBased is spelt as the main window's designer uses it).</summary>
 Public Enum enumAacEncodeModes
     QuailityBased = 0
-    BitrateBased
-    Custom
 End Enum
 
 Public Enum enumWmaEncodeModes
-    CBR = 0
-    VBR_Quality
+    VBR_Quality = 1
 End Enum
