@@ -18,9 +18,9 @@ Public Class App
     ''' <summary>
     ''' The update file's AppID is compared with this one.
     ''' </summary>
-    Public Shared ReadOnly Property ID As String
+    Public Shared ReadOnly Property ID As Version
         Get
-            Return Version
+            Return New Version(Version)
         End Get
     End Property
 

@@ -104,7 +104,11 @@ Public Class ListItem
         args.AppendFormat("""{0}"" -o ""{1}"" {2}", FileName, outputFile, setting.Arguments)
 
         If Trim.Enabled AndAlso Trim.EndTime > Trim.StartTime Then
-            args.AppendFormat(" -ss {0} -endpos {1}", Trim.StartTime, Trim.EndTime - Trim.StartTime)
+            ' -ss would start at the key frame before the start; an edit list that skips up to the
+            ' start, with -hr-edl-seek, starts at the start's own picture.
+            Dim edl As String = Path.Combine(Path.GetTempPath(), "ScreenRecordingSuite-trim.edl")
+            File.WriteAllText(edl, String.Format("0 {0} 0", Trim.StartTime))
+            args.AppendFormat(" -edl ""{0}"" -hr-edl-seek -endpos {1}", edl, Trim.EndTime - Trim.StartTime)
         End If
 
         Dim filters As New List(Of String)

@@ -122,7 +122,7 @@ Public Class ScreenRecording
             _capturer.CaptureRectWidth = rect.Width
             _capturer.CaptureRectHeight = rect.Height
             _capturer.CaptureAreaFollowsMouse = (type = recordingType.aroundMouse)
-            _capturer.AudioEnabled = (Config.audioSource <> 0)
+            _capturer.AudioSource = CType(Config.audioSource, AudioSoundRecorder.enumAudioSources)
             _capturer.OverlayingRedTextCaption = WatermarkText
             _capturer.OutputFileName = file
             Directory.CreateDirectory(Path.GetDirectoryName(file))

@@ -41,7 +41,7 @@ Public Class Updates
         vup.Load(App.urlUpdate)
         Dim xnode As XmlNode = vup.SelectSingleNode("Zenvitor")
         Dim node As XmlNode = xnode
-        Dim newID As String = node("AppID").InnerText.Trim
+        Dim newID As New Version(node("AppID").InnerText.Trim)
         Dim strDenyUsers As String = node("AppUsers").InnerText.Trim
         Changelog = node("AppChangeLogs").InnerText.Trim
         Changelog = Changelog.Replace("[CRLF]", vbCrLf)

@@ -159,9 +159,10 @@ Public Class ctl_player
     End Function
 
     ''' <summary>
-    ''' The frame is four thin panels on the picture (the player draws beside them, not over them).
-    ''' For example a 320x240 video shown 640x480 with the frame at 10,20 100x50 puts the frame at
-    ''' 20,40 200x100.
+    ''' The frame is four thin panels over the picture (the player draws beside them, not over them).
+    ''' They sit beside pVideo, not in it: once the player has ended, no window can be made inside
+    ''' the one it drew in (X BadMatch). For example a 320x240 video shown 640x480 with the frame at
+    ''' 10,20 100x50 puts the frame at 20,40 200x100 from the picture's corner.
     ''' </summary>
     Private Sub ShowCropFrame()
         Try
@@ -170,7 +171,7 @@ Public Class ctl_player
                 _cropLines = New Panel() {New Panel, New Panel, New Panel, New Panel}
                 For Each line As Panel In _cropLines
                     line.BackColor = Color.Orange
-                    pVideo.Controls.Add(line)
+                    Controls.Add(line)
                 Next
             End If
             Dim visible As Boolean = _showCrop AndAlso VideoWidth > 0 AndAlso VideoHeight > 0
@@ -181,10 +182,10 @@ Public Class ctl_player
             Dim r As Rectangle = CropRectangle()
             Dim sx As Double = pVideo.Width / VideoWidth
             Dim sy As Double = pVideo.Height / VideoHeight
-            Dim x1 As Integer = CInt(r.Left * sx)
-            Dim y1 As Integer = CInt(r.Top * sy)
-            Dim x2 As Integer = Math.Max(x1 + LineWidth, CInt(r.Right * sx))
-            Dim y2 As Integer = Math.Max(y1 + LineWidth, CInt(r.Bottom * sy))
+            Dim x1 As Integer = pVideo.Left + CInt(r.Left * sx)
+            Dim y1 As Integer = pVideo.Top + CInt(r.Top * sy)
+            Dim x2 As Integer = Math.Max(x1 + LineWidth, pVideo.Left + CInt(r.Right * sx))
+            Dim y2 As Integer = Math.Max(y1 + LineWidth, pVideo.Top + CInt(r.Bottom * sy))
             _cropLines(0).Bounds = New Rectangle(x1, y1, x2 - x1, LineWidth)
             _cropLines(1).Bounds = New Rectangle(x1, y2 - LineWidth, x2 - x1, LineWidth)
             _cropLines(2).Bounds = New Rectangle(x1, y1, LineWidth, y2 - y1)
@@ -197,7 +198,7 @@ Public Class ctl_player
         End Try
     End Sub
 
-    Private Sub pVideo_Resize(ByVal sender As Object, ByVal e As EventArgs) Handles pVideo.Resize
+    Private Sub pVideo_Resize(ByVal sender As Object, ByVal e As EventArgs) Handles pVideo.Resize, pVideo.Move
         ShowCropFrame()
     End Sub
 

@@ -597,6 +597,7 @@ Public Class editRecordRegion
         _selectedImage = False
         ' Stopping painting discards every mark, so each StartPaint begins with a blank overlay.
         Me.OperateManager.Clear()
+        HideTextBox()
         Me.Invalidate()
     End Sub
 

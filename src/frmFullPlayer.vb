@@ -688,6 +688,7 @@ Public Class frmFullPlayer
         MediaPlayer.Mplayer.SetSeek(player_trackbar.Value, player_trackbar.Max, True)
         If Status = PlayerStatus.Paused Then
             Status = PlayerStatus.Playing
+            btnPlay.Image = My.Resources.pauseplay1
         End If
     End Sub
 
@@ -767,8 +768,8 @@ Public Class frmFullPlayer
                         If player_trackbar.Value < player_trackbar.Max Then
                             ' The trackbar counts seconds, so Right and Left jump 20 seconds.
                             Dim i As Integer = player_trackbar.Value + 20
-                            MediaPlayer.Mplayer.SetSeek(i, player_trackbar.Max, True)
                             player_trackbar.Value = i
+                            player_trackbar_Scroll(Nothing, Nothing)
                         End If
                     End If
                     bHandled = True
@@ -777,8 +778,8 @@ Public Class frmFullPlayer
                     If Not Status = PlayerStatus.Stopped Then
                         If player_trackbar.Value > player_trackbar.Min Then
                             Dim i As Integer = player_trackbar.Value - 20
-                            MediaPlayer.Mplayer.SetSeek(i, player_trackbar.Max, True)
                             player_trackbar.Value = i
+                            player_trackbar_Scroll(Nothing, Nothing)
                         End If
                     End If
                     bHandled = True

@@ -616,6 +616,8 @@ Partial Public Class frmMain
         ' The bar shows ScreenRecording's time and state by itself; here it shows the recorder's.
         _audioBar = New frmControlBar()
         _audioBar.timerElapsed.Enabled = False
+        ' Nothing on the screen is recorded, so there is nothing to draw on.
+        _audioBar.btnEdit.Visible = False
         AddHandler _audioBar.btnPause.Click, AddressOf AudioPauseOrResume
         AddHandler _audioBar.btnStop.Click, AddressOf StopAudioRecording
         _audioBar.Location = New Point(Var.screenWidth - _audioBar.Width, Var.screenHeight - _audioBar.Height)
@@ -655,12 +657,15 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub StopAudioRecording() Handles menuStop.Click
-        If EndAudioRecording() Then ShowMainWindow()
+        EndAudioRecording()
     End Sub
 
-    ''' <summary>Ends the audio recording and puts its MP3 on the list; False when none runs.</summary>
-    Private Function EndAudioRecording() As Boolean
-        If asr.Status = AudioSoundRecorder.enumRecorderStates.Stopped Then Return False
+    ''' <summary>
+    ''' Ends the audio recording, shows the main window (unless the program is closing) and puts
+    ''' the MP3 on its list.
+    ''' </summary>
+    Private Sub EndAudioRecording()
+        If asr.Status = AudioSoundRecorder.enumRecorderStates.Stopped Then Exit Sub
         timerAudio.Stop()
         Try
             asr.Stop()
@@ -670,9 +675,10 @@ Partial Public Class frmMain
         If _audioBar IsNot Nothing Then _audioBar.Close()
         _audioBar = Nothing
         toolRecord.Enabled = True
+        ' Shown first: Mono drops the list's header when a row is added while it is hidden.
+        If Not _closed Then ShowMainWindow()
         AddRecording(_audioFile)
-        Return True
-    End Function
+    End Sub
 
     ''' <summary>
     ''' During an audio recording the tray menu acts on it (the Recording region's handlers act on

@@ -108,7 +108,38 @@ Public Class ConverterTests
         End Using
         Assert.AreEqual({0, 1}, {item.Trim.StartTime, item.Trim.EndTime})
         item.Trim.EndTime = 0
-        StringAssert.DoesNotContain("-ss", item.CreatMencoderArguments(AppConst.OutputSetting.Profiles(0), "out.mp4"), "an empty trim keeps the whole file")
+        StringAssert.DoesNotContain("-edl", item.CreatMencoderArguments(AppConst.OutputSetting.Profiles(0), "out.mp4"), "an empty trim keeps the whole file")
+    End Sub
+
+    <Test>
+    Public Sub TrimStartsAtItsOwnPictureWithKeyFramesFarApart()
+        ' Brighter by the second and with one key frame only, so a picture tells its time.
+        Dim video As String = Path.Combine(Folder, "ramp.mp4")
+        Run("ffmpeg", "-y -loglevel error -f lavfi -i color=black:size=160x120:rate=10:duration=8,geq=lum='16+T*20':cb=128:cr=128 -pix_fmt yuv420p """ & video & """")
+        Dim item As New ListItem(video)
+        item.Trim = New TrimInfo With {.Enabled = True, .StartTime = 2, .EndTime = 6}
+        Dim output As String = Path.Combine(Folder, "ramp-trimmed.mp4")
+        Run(ListItem.ProgramPath(Var.MencoderName), item.CreatMencoderArguments(AppConst.OutputSetting.Profiles(0), output))
+        Assert.That(Val(New MediaInfo(output).General(0).PlayTime), Iz.InRange(3800, 4200))
+        Assert.AreEqual(Brightness(video, 2), Brightness(output, 0), 4, "the first picture is the one at the trim start")
+    End Sub
+
+    <Test>
+    Public Sub CropCanBeSetAfterThePreviewHasEnded()
+        Dim item As New ListItem(MakeVideo("ended.mp4", 1, 160, 120))
+        Using edit As New frmEditVideo(item)
+            edit.Show()
+            Assert.IsTrue(WaitFor(Function() edit.player.Mplayer.HasExited, 8000), "the preview ends")
+            Pump(300)
+            edit.cbCrop.Checked = True
+            Pump(500)
+            Assert.IsTrue(edit.Visible)
+            Drag(edit.player.pVideo, New PointF(0.25, 0.25), New PointF(0.75, 0.75))
+            Pump(300)
+            edit.btnOK.PerformClick()
+        End Using
+        Assert.IsTrue(item.Crop.Enabled)
+        Assert.That(item.Crop.Width, Iz.InRange(79, 81))
     End Sub
 
     <Test>
@@ -118,7 +149,7 @@ Public Class ConverterTests
         Dim setting As AppConst.OutputSetting = AppConst.OutputSetting.Profiles(1)
         Dim plain As String = item.CreatMencoderArguments(setting, "out.avi")
         StringAssert.StartsWith(String.Format("""{0}"" -o ""out.avi"" {1}", video, setting.Arguments), plain)
-        For Each part As String In {"-ss", "-vf", "-delay", "-sub", "-sid"}
+        For Each part As String In {"-edl", "-vf", "-delay", "-sub", "-sid"}
             StringAssert.DoesNotContain(part, plain)
         Next
         StringAssert.Contains("-nosound", plain, "a file without sound is converted without")
@@ -134,7 +165,7 @@ Public Class ConverterTests
         Finally
             Threading.Thread.CurrentThread.CurrentCulture = culture
         End Try
-        StringAssert.Contains(" -ss 1 -endpos 2", edited)
+        StringAssert.Contains(" -hr-edl-seek -endpos 2", edited)
         StringAssert.Contains(" -vf crop=100:60:3:5,eq2=1:1.2:-0.5:1.1", edited, "even sizes, then the effects")
         StringAssert.Contains(" -delay 0.5", edited)
 
@@ -220,6 +251,15 @@ Public Class ConverterTests
     Private Shared Sub Raise(ByVal control As Control, ByVal method As String, ByVal e As EventArgs)
         control.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, New Type() {e.GetType()}, Nothing).Invoke(control, New Object() {e})
     End Sub
+
+    ''' <summary>The red of the picture's middle at the given second, as ffmpeg decodes it.</summary>
+    Private Shared Function Brightness(ByVal video As String, ByVal seconds As Double) As Integer
+        Dim picture As String = Path.Combine(Folder, "frame.png")
+        Run("ffmpeg", String.Format(Globalization.CultureInfo.InvariantCulture, "-y -loglevel error -i ""{0}"" -ss {1} -frames:v 1 ""{2}""", video, seconds, picture))
+        Using b As New Bitmap(picture)
+            Return b.GetPixel(b.Width \ 2, b.Height \ 2).R
+        End Using
+    End Function
 
     Private Shared Function WaitFor(ByVal condition As Func(Of Boolean), ByVal milliseconds As Integer) As Boolean
         Dim until As Date = Now.AddMilliseconds(milliseconds)

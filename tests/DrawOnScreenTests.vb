@@ -165,4 +165,23 @@ Public Class DrawOnScreenTests
         End Using
     End Sub
 
+    <Test>
+    Public Sub ClosingTheEditorDuringATextEntryLeavesTheNextOpeningBlank()
+        Assert.IsTrue(ScreenRecording.StartRecording(ScreenRecording.recordingType.region, New Rectangle(100, 100, 320, 240), ScreenRecording.getAutoName(ScreenRecording.recordingType.region, True)))
+        Using bar As New frmControlBar
+            bar.Show()
+            bar.btnEdit.PerformClick()
+            Dim edit As editRecordRegion = Editor()
+            bar.drawToolsRecord.buttonText.PerformClick()
+            Click(edit, 50, 40)
+            edit.textBox.Text = "abc"
+            GetType(editRecordRegion).GetMethod("ProcessCmdKey", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(edit, New Object() {New Message, Keys.Escape})
+            bar.btnEdit.PerformClick()
+            Assert.IsFalse(edit.textBox.Visible)
+            bar.drawToolsRecord.buttonRectangle.PerformClick()
+            Drag(edit, 10, 10, 60, 60)
+            Assert.AreEqual(1, edit.OperateManager.OperateCount, "drawing works again")
+        End Using
+    End Sub
+
 End Class

@@ -87,6 +87,26 @@ Public Class PlayerTests
     End Sub
 
     <Test>
+    Public Sub SpaceAfterASeekWhilePausedPausesWhereTheSeekWent()
+        Dim video As String = MakeVideo("seek.mp4", 60)
+        Using player As New frmFullPlayer
+            player.Init(video)
+            player.Show()
+            player.PlayVideo()
+            Dim mp As Mplayer = player.MediaPlayer.Mplayer
+            Assert.IsTrue(WaitFor(Function() mp.TimePosition > 0.5, 5000))
+            Press(player, Keys.Space)
+            Press(player, Keys.Right)
+            Assert.AreEqual(PlayerStatus.Playing, player.Status, "the player plays on from the seek")
+            Pump(700)
+            Press(player, Keys.Space)
+            Assert.AreEqual(PlayerStatus.Paused, player.Status)
+            Pump(700)
+            Assert.That(mp.TimePosition, Iz.InRange(20, 25), "no new playback from the start")
+        End Using
+    End Sub
+
+    <Test>
     Public Sub SizeKeysFitTheWindowToTheVideoWithinTheScreen()
         Dim area As Rectangle = My.Computer.Screen.WorkingArea
         Using player As New frmFullPlayer

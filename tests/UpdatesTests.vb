@@ -15,15 +15,16 @@ Public Class UpdatesTests
         End Using
     End Function
 
-    <Test>
-    Public Sub NewerVersionShowsItsChangelog()
-        App.urlUpdate = UpdateFile("9.9.9")
+    <TestCase("10.0.0")>
+    <TestCase("3.0.1")>
+    Public Sub NewerVersionShowsItsChangelog(ByVal appId As String)
+        App.urlUpdate = UpdateFile(appId)
         Dim text As String = CheckFromTheHelpMenu()
         StringAssert.StartsWith(Lang.upDetectedNewVersion.Replace("[#AppName#]", App.Name).Replace("[#NewLine#]", vbCrLf), text)
         StringAssert.Contains("Faster capture" & vbCrLf & "New icons", text)
     End Sub
 
-    <TestCase("0.9.0")>
+    <TestCase("3.0.0")>
     <TestCase(Nothing)>
     Public Sub OlderOrMissingUpdateFileShowsTheLatestVersionMessage(ByVal appId As String)
         App.urlUpdate = If(appId Is Nothing, Path.Combine(Folder, "no-such-update.xml"), UpdateFile(appId))

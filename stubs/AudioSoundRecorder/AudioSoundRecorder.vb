@@ -144,18 +144,7 @@ Public Class AudioSoundRecorder
 
     Private Sub StartPiece()
         Dim piece As String = Path.Combine(_piecesFolder, "piece" & _pieces.Count & ".wav")
-        Dim input As String
-        Select Case _source
-            Case enumAudioSources.SystemSound
-                input = "sine=frequency=440:sample_rate=44100"
-            Case enumAudioSources.DeviceSound
-                input = "sine=frequency=660:sample_rate=44100"
-            Case enumAudioSources.Both
-                input = "sine=frequency=440:sample_rate=44100[a];sine=frequency=660:sample_rate=44100[b];[a][b]amix=inputs=2[out0]"
-            Case Else
-                input = "anullsrc=r=44100:cl=stereo"
-        End Select
-        _ffmpeg = StartFFmpeg(String.Format("-y -loglevel error -nostats -re -f lavfi -i ""{0}"" -ac 2 -c:a pcm_s16le ""{1}""", input, piece))
+        _ffmpeg = StartFFmpeg(String.Format("-y -loglevel error -nostats -re -f lavfi -i ""{0}"" -ac 2 -c:a pcm_s16le ""{1}""", StandInInput(_source), piece))
         _recorded.Start()
         _pieces.Add(piece)
         ' A stand-in source that ffmpeg cannot open makes it end at once.
@@ -165,6 +154,23 @@ Public Class AudioSoundRecorder
             Throw New InvalidOperationException("ffmpeg could not record: " & _errors.ToString())
         End If
     End Sub
+
+    ''' <summary>
+    ''' The stand-in input (an ffmpeg lavfi graph) of a source; the screen capturer's stand-in
+    ''' records its sound from the same inputs.
+    ''' </summary>
+    Public Shared Function StandInInput(ByVal source As enumAudioSources) As String
+        Select Case source
+            Case enumAudioSources.SystemSound
+                Return "sine=frequency=440:sample_rate=44100"
+            Case enumAudioSources.DeviceSound
+                Return "sine=frequency=660:sample_rate=44100"
+            Case enumAudioSources.Both
+                Return "sine=frequency=440:sample_rate=44100[a];sine=frequency=660:sample_rate=44100[b];[a][b]amix=inputs=2[out0]"
+            Case Else
+                Return "anullsrc=r=44100:cl=stereo"
+        End Select
+    End Function
 
     ''' <summary>Ends the running ffmpeg as a user would ("q"), so that it finishes the piece.</summary>
     Private Sub EndPiece()

@@ -2,8 +2,8 @@
 ' library which cannot be had here. It hands the capture on to ffmpeg: x11grab of this machine's
 ' X display ($DISPLAY), 10 frames a second, H.264 in an mp4 file. Pause ends the current piece
 ' and Resume starts a new one; Stop joins the pieces (concat demuxer) into the output file, so
-' the paused time is not in the video. There is no sound card here: when audio is enabled the
-' sound comes from a plain stand-in source (ffmpeg's silent "anullsrc"), not from a device.
+' the paused time is not in the video. There is no sound card here: the chosen sound source is
+' taken from the AudioSoundRecorder stand-in's inputs (tones), not from a device.
 
 Imports System.Diagnostics
 Imports System.IO
@@ -34,8 +34,8 @@ Public Class CapturerClass
     ''' <summary>The video file that Stop writes.</summary>
     Public Property OutputFileName As String = ""
 
-    ''' <summary>The video gets a sound track (here from the stand-in source).</summary>
-    Public Property AudioEnabled As Boolean
+    ''' <summary>The source of the video's sound track (None: no sound track).</summary>
+    Public Property AudioSource As AudioSoundRecorder.enumAudioSources
 
     ''' <summary>Text drawn in red on every frame (none when empty).</summary>
     Public Property OverlayingRedTextCaption As String = ""
@@ -109,7 +109,7 @@ Public Class CapturerClass
         Dim args As New StringBuilder("-y -loglevel error -nostats -progress pipe:1 -stats_period 0.1 -probesize 32 -analyzeduration 0 -f x11grab")
         If CaptureAreaFollowsMouse Then args.Append(" -follow_mouse centered")
         args.AppendFormat(" -video_size {0}x{1} -framerate 10 -i {2}+{3},{4}", width, height, display, CaptureRectLeft, CaptureRectTop)
-        If AudioEnabled Then args.Append(" -f lavfi -i anullsrc=r=44100:cl=stereo")
+        If AudioSource <> AudioSoundRecorder.enumAudioSources.None Then args.AppendFormat(" -f lavfi -i ""{0}""", AudioSoundRecorder.AudioSoundRecorder.StandInInput(AudioSource))
         If Not String.IsNullOrEmpty(OverlayingRedTextCaption) Then
             Dim font As String = If(File.Exists(FontFile), "fontfile=" & FontFile & ":", "")
             ' Smaller text for small areas, so that the caption fits.
@@ -117,7 +117,7 @@ Public Class CapturerClass
             args.AppendFormat(" -vf ""drawtext={0}text='{1}':fontcolor=red:fontsize={2}:x=8:y=h-th-8""", font, EscapeText(OverlayingRedTextCaption), size)
         End If
         args.Append(" -c:v libx264 -preset ultrafast -pix_fmt yuv420p")
-        If AudioEnabled Then args.Append(" -c:a aac -shortest")
+        If AudioSource <> AudioSoundRecorder.enumAudioSources.None Then args.Append(" -c:a aac -shortest")
         args.AppendFormat(" ""{0}""", piece)
 
         _ffmpeg = StartFFmpeg(args.ToString())
