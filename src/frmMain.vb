@@ -711,6 +711,14 @@ Partial Public Class frmMain
         Return CStr(lvRecodList.SelectedItems(0).Tag)
     End Function
 
+    ''' <summary>The selected recording's file while it is on the disk; else "" (and a message when it is gone).</summary>
+    Private Function SelectedExistingFile() As String
+        Dim file As String = SelectedFile()
+        If file = "" OrElse IO.File.Exists(file) Then Return file
+        Tools.messageBox.showErrorMessagebox(Lang.mainFileNotExist, Me, False)
+        Return ""
+    End Function
+
     ''' <summary>
     ''' The list's buttons and menu entries act on the selection, so they are enabled only with one.
     ''' </summary>
@@ -736,12 +744,8 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub btnPlay_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnPlay.Click, menuPlay.Click, lvRecodList.DoubleClick
         Try
-            Dim file As String = SelectedFile()
+            Dim file As String = SelectedExistingFile()
             If file = "" Then Exit Sub
-            If Not IO.File.Exists(file) Then
-                Tools.messageBox.showErrorMessagebox(Lang.mainFileNotExist, Me, False)
-                Exit Sub
-            End If
             Dim player As New frmFullPlayer
             player.Init(file)
             player.Show()
@@ -753,12 +757,8 @@ Partial Public Class frmMain
 
     Private Sub menuFileInformation_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuFileInformation.Click
         Try
-            Dim file As String = SelectedFile()
+            Dim file As String = SelectedExistingFile()
             If file = "" Then Exit Sub
-            If Not IO.File.Exists(file) Then
-                Tools.messageBox.showErrorMessagebox(Lang.mainFileNotExist, Me, False)
-                Exit Sub
-            End If
             Dim info As New frmFileInformation(file)
             info.Show(Me)
         Catch ex As Exception

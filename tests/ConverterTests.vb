@@ -248,10 +248,6 @@ Public Class ConverterTests
         Raise(area, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, x2, y2, 0))
     End Sub
 
-    Private Shared Sub Raise(ByVal control As Control, ByVal method As String, ByVal e As EventArgs)
-        control.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, New Type() {e.GetType()}, Nothing).Invoke(control, New Object() {e})
-    End Sub
-
     ''' <summary>The red of the picture's middle at the given second, as ffmpeg decodes it.</summary>
     Private Shared Function Brightness(ByVal video As String, ByVal seconds As Double) As Integer
         Dim picture As String = Path.Combine(Folder, "frame.png")
@@ -261,13 +257,6 @@ Public Class ConverterTests
         End Using
     End Function
 
-    Private Shared Function WaitFor(ByVal condition As Func(Of Boolean), ByVal milliseconds As Integer) As Boolean
-        Dim until As Date = Now.AddMilliseconds(milliseconds)
-        While Not condition() AndAlso Now < until
-            Pump(50)
-        End While
-        Return condition()
-    End Function
 #End Region
 
 End Class

@@ -52,18 +52,10 @@ Public Class DrawOnScreenTests
         Using f As New frmMain
             f.Show()
             Pump(100)
-            Dim watch As New Timer With {.Interval = 50}
-            AddHandler watch.Tick, Sub()
-                                       Dim picker As selectRecordRegion = Application.OpenForms.OfType(Of selectRecordRegion).FirstOrDefault(Function(x) x.Visible)
-                                       If picker Is Nothing Then Return
-                                       watch.Stop()
-                                       picker.Enabled = True
-                                       picker.MoveSelectedRegionTo(New Size(320, 240), New Point(100, 100))
-                                       picker.btnOK.PerformClick()
-                                   End Sub
-            watch.Start()
-            f.toolRecord.PerformButtonClick()
-            watch.Dispose()
+            Using PickArea(New Size(320, 240), New Point(100, 100))
+                f.toolRecord.PerformButtonClick()
+            End Using
+            ThrowDriveFailure()
             Dim bar As frmControlBar = Application.OpenForms.OfType(Of frmControlBar).Single
             Assert.IsFalse(ToolsOpen(bar))
             Pump(500)

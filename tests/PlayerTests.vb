@@ -254,10 +254,10 @@ Public Class PlayerTests
 
             f.menuSelectAll.PerformClick()
             Assert.AreEqual(2, f.lvRecodList.SelectedItems.Count)
-            Assert.AreEqual(Lang.mainDeleteConfirm, AnswerMessageBox(Sub() f.btnDelete.PerformClick(), DialogResult.No))
+            Assert.AreEqual(Lang.mainDeleteConfirm, CaptureMessageBox(Sub() f.btnDelete.PerformClick(), answer:=DialogResult.No))
             Assert.AreEqual(2, f.lvRecodList.Items.Count)
             Assert.IsTrue(File.Exists(second) AndAlso File.Exists(third), "No keeps the files")
-            AnswerMessageBox(Sub() f.btnDelete.PerformClick(), DialogResult.Yes)
+            CaptureMessageBox(Sub() f.btnDelete.PerformClick(), answer:=DialogResult.Yes)
             Assert.AreEqual(0, f.lvRecodList.Items.Count)
             Assert.IsFalse(File.Exists(second) OrElse File.Exists(third))
             Assert.IsFalse(f.btnDelete.Enabled)
@@ -273,41 +273,6 @@ Public Class PlayerTests
         GetType(frmFullPlayer).GetMethod("ProcessCmdKey", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(player, New Object() {msg, key})
     End Sub
 
-    ''' <summary>Raises a control's event through its protected On... method.</summary>
-    Private Shared Sub Raise(ByVal control As Control, ByVal method As String, ByVal e As EventArgs)
-        control.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, New Type() {e.GetType()}, Nothing).Invoke(control, New Object() {e})
-    End Sub
-
-    Private Shared Function WaitFor(ByVal condition As Func(Of Boolean), ByVal milliseconds As Integer) As Boolean
-        Dim until As Date = Now.AddMilliseconds(milliseconds)
-        While Not condition() AndAlso Now < until
-            Pump(50)
-        End While
-        Return condition()
-    End Function
-
-    ''' <summary>
-    ''' Runs the action, answers the message box it leads to with the given button and returns its text.
-    ''' </summary>
-    Private Shared Function AnswerMessageBox(ByVal action As Action, ByVal answer As DialogResult) As String
-        Dim text As String = ""
-        Dim boxType As Type = GetType(System.Windows.Forms.MessageBox).GetNestedType("MessageBoxForm", BindingFlags.NonPublic)
-        Dim watch As New Timer With {.Interval = 50}
-        AddHandler watch.Tick, Sub()
-                                   For Each f As Form In Application.OpenForms
-                                       If f.GetType Is boxType Then
-                                           text = CStr(boxType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
-                                           watch.Stop()
-                                           f.DialogResult = answer
-                                           Exit For
-                                       End If
-                                   Next
-                               End Sub
-        watch.Start()
-        action()
-        watch.Dispose()
-        Return text
-    End Function
 #End Region
 
 End Class

@@ -17,42 +17,7 @@ Public Class RecordingTests
         ScreenRecording.StopRecording()
     End Sub
 
-#Region "Driving the windows"
-    Private _failure As Exception
-
-    ''' <summary>Drives the first visible T that opens (a modal dialog) once.</summary>
-    Private Function WhenShown(Of T As Form)(ByVal drive As Action(Of T)) As Timer
-        Dim watch As New Timer With {.Interval = 50}
-        AddHandler watch.Tick, Sub()
-                                   Dim form As T = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(x) x.Visible)
-                                   If form Is Nothing Then Return
-                                   watch.Stop()
-                                   Try
-                                       drive(form)
-                                   Catch ex As Exception
-                                       _failure = ex
-                                       form.Enabled = True
-                                       form.Close()
-                                   End Try
-                               End Sub
-        watch.Start()
-        Return watch
-    End Function
-
-    ''' <summary>Picks size at location in selectRecordRegion and presses Start.</summary>
-    Private Function PickArea(ByVal size As Size, ByVal location As Point) As Timer
-        Return WhenShown(Of selectRecordRegion)(Sub(picker)
-                                                    ' Enabled as by the press that starts a selection.
-                                                    picker.Enabled = True
-                                                    picker.MoveSelectedRegionTo(size, location)
-                                                    picker.btnOK.PerformClick()
-                                                End Sub)
-    End Function
-
-    Private Sub ThrowFailure()
-        If _failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(_failure).Throw()
-    End Sub
-
+#Region "Helpers"
     Private Function Probe(ByVal file As String, ByVal entries As String) As String
         Return Run("ffprobe", "-v error -show_entries " & entries & " -of default=nw=1 """ & file & """")
     End Function
@@ -80,7 +45,7 @@ Public Class RecordingTests
                                                  End Sub)
                 f.toolRecord.PerformButtonClick()
             End Using
-            ThrowFailure()
+            ThrowDriveFailure()
             Assert.IsTrue(tipsType, "the hotkey tips")
             Assert.IsFalse(Config.tipsHotkeyShow)
             Assert.AreEqual(ScreenRecording.recordingStatus.Recording, ScreenRecording.Status)
@@ -130,7 +95,7 @@ Public Class RecordingTests
                                                  End Sub)
                 f.toolFullScreen.PerformClick()
             End Using
-            ThrowFailure()
+            ThrowDriveFailure()
             Assert.AreEqual(1, shown)
             Assert.IsTrue(Config.tipsFullscreenShow, "shown again next time")
             Assert.AreEqual(New Rectangle(0, 0, 1280, 800), ScreenRecording.CaptureRect)
@@ -156,7 +121,7 @@ Public Class RecordingTests
                 f.toolFullScreen.PerformClick()
                 Pump(200)
             End Using
-            ThrowFailure()
+            ThrowDriveFailure()
             Assert.AreEqual(2, shown)
             Assert.AreEqual(ScreenRecording.recordingStatus.Recording, ScreenRecording.Status)
             ScreenRecording.StopRecording()
@@ -171,7 +136,7 @@ Public Class RecordingTests
             Using PickArea(New Size(320, 240), New Point(10, 10))
                 f.toolAroundMouse.PerformClick()
             End Using
-            ThrowFailure()
+            ThrowDriveFailure()
             Dim box As frmRegionBox = Application.OpenForms.OfType(Of frmRegionBox).Single
             Cursor.Position = New Point(640, 400)
             Pump(400)

@@ -43,10 +43,10 @@ Public Module TestMedia
     End Sub
 
     ''' <summary>
-    ''' Runs the action, waits for the message box it leads to, closes it and returns its text
-    ''' ("" when none came within the time).
+    ''' Runs the action, waits for the message box it leads to, answers it (Cancel closes it) and
+    ''' returns its text ("" when none came within the time).
     ''' </summary>
-    Public Function CaptureMessageBox(ByVal action As Action, Optional ByVal milliseconds As Integer = 10000) As String
+    Public Function CaptureMessageBox(ByVal action As Action, Optional ByVal milliseconds As Integer = 10000, Optional ByVal answer As DialogResult = DialogResult.Cancel) As String
         Dim text As String = ""
         Dim boxType As Type = GetType(System.Windows.Forms.MessageBox).GetNestedType("MessageBoxForm", Reflection.BindingFlags.NonPublic)
         Dim watch As New Timer With {.Interval = 50}
@@ -55,7 +55,7 @@ Public Module TestMedia
                                        If f.GetType Is boxType Then
                                            text = CStr(boxType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f))
                                            watch.Stop()
-                                           f.Close()
+                                           f.DialogResult = answer
                                            Exit For
                                        End If
                                    Next
@@ -69,6 +69,61 @@ Public Module TestMedia
         End While
         watch.Dispose()
         Return text
+    End Function
+
+    ''' <summary>Raises a control's event through its protected On... method.</summary>
+    Public Sub Raise(ByVal control As Control, ByVal method As String, ByVal e As EventArgs)
+        control.GetType().GetMethod(method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, New Type() {e.GetType()}, Nothing).Invoke(control, New Object() {e})
+    End Sub
+
+    ''' <summary>Lets the forms work until the condition holds or the time is up; the condition then.</summary>
+    Public Function WaitFor(ByVal condition As Func(Of Boolean), ByVal milliseconds As Integer) As Boolean
+        Dim until As Date = Now.AddMilliseconds(milliseconds)
+        While Not condition() AndAlso Now < until
+            Pump(50)
+        End While
+        Return condition()
+    End Function
+
+    Private _driveFailure As Exception
+
+    ''' <summary>
+    ''' Drives the first visible T that opens (a modal dialog) once; what the drive throws closes
+    ''' the window and comes out of ThrowDriveFailure.
+    ''' </summary>
+    Public Function WhenShown(Of T As Form)(ByVal drive As Action(Of T)) As Timer
+        Dim watch As New Timer With {.Interval = 50}
+        AddHandler watch.Tick, Sub()
+                                   Dim form As T = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(x) x.Visible)
+                                   If form Is Nothing Then Return
+                                   watch.Stop()
+                                   Try
+                                       drive(form)
+                                   Catch ex As Exception
+                                       _driveFailure = ex
+                                       form.Enabled = True
+                                       form.Close()
+                                   End Try
+                               End Sub
+        watch.Start()
+        Return watch
+    End Function
+
+    ''' <summary>Throws, once, what a WhenShown drive threw.</summary>
+    Public Sub ThrowDriveFailure()
+        Dim failure As Exception = _driveFailure
+        _driveFailure = Nothing
+        If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
+    End Sub
+
+    ''' <summary>Picks size at location in selectRecordRegion and presses Start.</summary>
+    Public Function PickArea(ByVal size As Size, ByVal location As Point) As Timer
+        Return WhenShown(Of selectRecordRegion)(Sub(picker)
+                                                    ' Enabled as by the press that starts a selection.
+                                                    picker.Enabled = True
+                                                    picker.MoveSelectedRegionTo(size, location)
+                                                    picker.btnOK.PerformClick()
+                                                End Sub)
     End Function
 
 End Module

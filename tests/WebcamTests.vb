@@ -25,26 +25,6 @@ Public Class WebcamTests
     End Sub
 
 #Region "Helpers"
-    Private _failure As Exception
-
-    ''' <summary>Drives the first visible T that opens (a modal dialog) once.</summary>
-    Private Function WhenShown(Of T As Form)(ByVal drive As Action(Of T)) As Timer
-        Dim watch As New Timer With {.Interval = 50}
-        AddHandler watch.Tick, Sub()
-                                   Dim form As T = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(x) x.Visible)
-                                   If form Is Nothing Then Return
-                                   watch.Stop()
-                                   Try
-                                       drive(form)
-                                   Catch ex As Exception
-                                       _failure = ex
-                                       form.Close()
-                                   End Try
-                               End Sub
-        watch.Start()
-        Return watch
-    End Function
-
     Private Shared Sub Invoke(ByVal target As Object, ByVal method As String, ByVal ParamArray args As Object())
         GetType(Control).GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, args)
     End Sub
@@ -65,11 +45,7 @@ Public Class WebcamTests
         Using f As New frmMain
             f.Show()
             Pump(100)
-            Using pick As Timer = WhenShown(Of selectRecordRegion)(Sub(picker)
-                                                       picker.Enabled = True
-                                                       picker.MoveSelectedRegionTo(New Size(320, 240), New Point(100, 100))
-                                                       picker.btnOK.PerformClick()
-                                                   End Sub),
+            Using pick As Timer = PickArea(New Size(320, 240), New Point(100, 100)),
                   answer As Timer = WhenShown(Of frmRecordingTips)(Sub(tips)
                                                      tipsText = tips.lblContent.Text
                                                      tips.cbDontShow.Checked = True
@@ -77,7 +53,7 @@ Public Class WebcamTests
                                                  End Sub)
                 f.toolWebcam.PerformClick()
             End Using
-            If _failure IsNot Nothing Then Throw _failure
+            ThrowDriveFailure()
             Assert.AreEqual(Lang.recordTipsWebcam, tipsText)
             Assert.IsFalse(Config.tipsWebcamShow)
             Assert.AreEqual(ScreenRecording.recordingStatus.Recording, ScreenRecording.Status)
