@@ -62,6 +62,7 @@ Public Class ColorLabel
       Dim g As Graphics = Me.CreateGraphics()
       Dim r As Rectangle = Me.ClientRectangle
       ControlPaint.DrawBorder(g, r, Color.Red, ButtonBorderStyle.Solid)
+      g.Dispose()
     Catch ex As Exception
       log(ex.ToString)
     End Try
@@ -73,8 +74,10 @@ Public Class ColorLabel
       Dim g As Graphics = Me.CreateGraphics()
       Dim r As Rectangle = Me.ClientRectangle
       ControlPaint.DrawBorder(g, r, BorderColor, ButtonBorderStyle.Solid)
+      g.Dispose()
     Catch ex As Exception
       log(ex.ToString)
     End Try
+    MyBase.OnMouseLeave(e)
   End Sub
 End Class

@@ -25,4 +25,9 @@ Public Class NativeMethods
     Public Shared Function ClipCursor(ByRef lpRect As RECT) As <MarshalAs(UnmanagedType.Bool)> Boolean
     End Function
 
+    ''' <summary>With IntPtr.Zero, the cursor is free again.</summary>
+    <DllImport("user32.dll")>
+    Public Shared Function ClipCursor(ByVal lpRect As IntPtr) As <MarshalAs(UnmanagedType.Bool)> Boolean
+    End Function
+
 End Class

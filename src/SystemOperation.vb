@@ -38,6 +38,10 @@ Public Class SystemOperation
                             ByVal prev As IntPtr,
                             ByVal relen As IntPtr) As Boolean
 
+    <DllImport("kernel32.dll", SetLastError:=True)>
+    Private Shared Function CloseHandle(ByVal handle As IntPtr) As Boolean
+    End Function
+
     Private Declare Auto Function ExitWindowsEx Lib "user32.dll" (
                             ByVal flg As Integer,
                             ByVal rea As Integer) As Boolean
@@ -79,6 +83,7 @@ Public Class SystemOperation
                                     False,
                                     tkp,
                                     0, IntPtr.Zero, IntPtr.Zero)
+        CloseHandle(htok)
         ' Without EWX_FORCE, applications get the chance to stop or delay the logoff; reason 0
         ' gives no specific cause.
         ret = ExitWindowsEx(EWX_LOGOFF, 0)
@@ -104,6 +109,7 @@ Public Class SystemOperation
                                     False,
                                     tkp,
                                     0, IntPtr.Zero, IntPtr.Zero)
+        CloseHandle(htok)
         ret = ExitWindowsEx(EWX_SHUTDOWN, 0)
         Return ret
     End Function
@@ -125,6 +131,7 @@ Public Class SystemOperation
                                     False,
                                     tkp,
                                     0, IntPtr.Zero, IntPtr.Zero)
+        CloseHandle(htok)
         ' Restarts after shutting down; it needs the same privilege as ShutDown.
         ret = ExitWindowsEx(EWX_REBOOT, 0)
         Return ret

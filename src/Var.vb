@@ -115,9 +115,11 @@ Public Class Var
   Public Shared ReadOnly Property CursorSelect As Cursor
     Get
       ' A new Cursor is built from the embedded PNG on every read, so each caller gets its own
-      ' handle.
-      Dim tc As New Cursor(New Bitmap(Image.FromStream(GetResource("selectCursor.png"))).GetHicon)
-      Return tc
+      ' handle; the stream and images it is made from are released.
+      Using stream As IO.Stream = GetResource("selectCursor.png"), png As Image = Image.FromStream(stream), bmp As New Bitmap(png)
+        Dim tc As New Cursor(bmp.GetHicon)
+        Return tc
+      End Using
     End Get
   End Property
 
@@ -153,11 +155,10 @@ Public Class Var
       Else
         width = 5
       End If
-      Dim tb As New Bitmap(width, height)
-      Dim g As Graphics = Graphics.FromImage(tb)
-      Dim b As New SolidBrush(color)
-      g.FillRectangle(b, New Rectangle(0, 0, width, height))
-      Return New Cursor(tb.GetHicon)
+      Using tb As New Bitmap(width, height), g As Graphics = Graphics.FromImage(tb), b As New SolidBrush(color)
+        g.FillRectangle(b, New Rectangle(0, 0, width, height))
+        Return New Cursor(tb.GetHicon)
+      End Using
     End Get
   End Property
 #End Region

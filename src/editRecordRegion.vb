@@ -51,7 +51,9 @@ Public Class editRecordRegion
         Try
             ' The capture is taken while the form is still at opacity 0. The timer makes the form
             ' opaque only on a later tick, after the new background is in place.
+            Dim oldImage As Image = Me.BackgroundImage
             Me.BackgroundImage = GetScreenRectangleImage(_recordRect)
+            If oldImage IsNot Nothing Then oldImage.Dispose()
             _selectedImage = True
             Me.timerOpacity.Start()
         Catch ex As Exception
@@ -61,6 +63,7 @@ Public Class editRecordRegion
 
     Public Sub StopPaint()
         Try
+            Me.timerOpacity.Stop()
             Me.Opacity = 0
             _selectedImage = False
             ResetSelectImage()
@@ -270,12 +273,12 @@ Public Class editRecordRegion
         Try
             Dim g As Graphics = e.Graphics
             g.SmoothingMode = SmoothingMode.AntiAlias
-            g.Clip = New Region(_selectedImageRect)
+            g.SetClip(_selectedImageRect)
             ' With a zero-width or zero-height selection, nothing is drawn, neither marks nor
             ' preview.
             If _selectedImageRect.Width <> 0 AndAlso _selectedImageRect.Height <> 0 Then
 
-                g.Clip = New Region(_selectedImageRect)
+                g.SetClip(_selectedImageRect)
 
                 DrawOperate(g)
 
@@ -463,8 +466,9 @@ Public Class editRecordRegion
                     Me.OperateManager.AddOperate(OperateType.DrawText, drawColor, textData)
                 Case DrawStyle.Line
                     ' With fewer than two points, DrawLines has nothing to join, so no operation
-                    ' is recorded.
+                    ' is recorded, and the single point of a plain click is dropped.
                     If Me.LinePointList.Count < 2 Then
+                        Me.LinePointList.Clear()
                         Return
                     End If
                     ' ToArray copies the points, so clearing the live list afterwards leaves the
@@ -473,6 +477,7 @@ Public Class editRecordRegion
                     Me.LinePointList.Clear()
                 Case DrawStyle.HighLight
                     If Me.LinePointHighLightList.Count < 2 Then
+                        Me.LinePointHighLightList.Clear()
                         Return
                     End If
                     ' The highlight alpha is built into the stored colour here, so DrawOperate
@@ -541,6 +546,8 @@ Public Class editRecordRegion
             AddHandler Me.textBox.TextChanged, AddressOf TextBoxTextChanged
             AddHandler Me.textBox.SizeChanged, AddressOf TextBoxSizeChanged
             AddHandler Me.textBox.KeyPress, AddressOf TextBoxKeyPress
+            ' Delete raises no KeyPress: it unblocks the input here.
+            AddHandler Me.textBox.KeyDown, Sub(s As Object, k As KeyEventArgs) If k.KeyCode = Keys.Delete Then Me.canInput = True
 
             AddHandler _colorSelector.OnColorChanged, AddressOf ColorSelectorColorChanged
 
@@ -667,9 +674,9 @@ Public Class editRecordRegion
         ' before this keystroke. TextBoxTextChanged reverts to it when the text would overflow.
         Me.previousText = textBox.Text
         If Me.canInput = False Then
-            ' While input is blocked, only these two character codes get through. Every other key
-            ' is swallowed by setting Handled.
-            If e.KeyChar = Convert.ToChar(46) Or e.KeyChar = Convert.ToChar(8) Then
+            ' While input is blocked, only Backspace gets through (Delete is let through in the
+            ' KeyDown handler). Every other key is swallowed by setting Handled.
+            If e.KeyChar = Convert.ToChar(8) Then
                 Me.canInput = True
             Else
                 Me.canInput = False

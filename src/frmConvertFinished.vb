@@ -78,9 +78,9 @@ Public Class frmConvertFinished
         Select Case Me.Opacity_Action
             Case OpacityAction.Loading
                 Dim o As Double = Me.Opacity + func.OpacityStep
-                ' The step that would reach OpacityMax is skipped, so the fade-in ends just below
-                ' it.
+                ' The step that would reach OpacityMax ends the fade-in at OpacityMax.
                 If o >= func.OpacityMax Then
+                    Me.Opacity = func.OpacityMax
                     Me.TimerOpacity.Enabled = False
                 Else
                     Me.Opacity = o

@@ -317,8 +317,9 @@ Partial Public Class frmEditVideo
             Dim doc As XmlDocument = New XmlDocument()
             ' The code page list is read from an embedded XML resource with one /root/item node
             ' per entry.
-            Dim stream As IO.Stream = Tools.GetResource("ANSI-Code-Page.xml")
-            doc.Load(stream)
+            Using stream As IO.Stream = Tools.GetResource("ANSI-Code-Page.xml")
+                doc.Load(stream)
+            End Using
 
             Dim nodes As XmlNodeList = doc.SelectNodes("/root/item")
 
@@ -394,7 +395,7 @@ Partial Public Class frmEditVideo
 
     Private Sub btnBrowseSubtitle_Click(sender As Object, e As EventArgs) Handles btnBrowseSubtitle.Click
         Try
-            Dim ofd As New OpenFileDialog()
+            Using ofd As New OpenFileDialog()
 
             With ofd
                 .Multiselect = False
@@ -415,6 +416,7 @@ Partial Public Class frmEditVideo
                 End If
 
             End With
+            End Using
         Catch ex As Exception
             log(ex.ToString)
         End Try
@@ -654,7 +656,7 @@ Partial Public Class frmEditVideo
 
     Private Sub btnBrowseSubtitle_MyClick(sender As Object, e As EventArgs)
         Try
-            Dim ofd As New OpenFileDialog()
+            Using ofd As New OpenFileDialog()
 
             With ofd
                 .Multiselect = False
@@ -675,6 +677,7 @@ Partial Public Class frmEditVideo
                 End If
 
             End With
+            End Using
         Catch ex As Exception
             log(ex.ToString)
         End Try

@@ -593,7 +593,7 @@ Partial Public Class frmEditVideo
                     ' The new playback is moved back to the position the track bar held before the
                     ' restart.
                     Mplayer.SetSeek(player_trackbar.Value, player_trackbar.Max, False)
-                    TrackBarVolume.Value = TrackBarVolume.Value
+                    TrackBarVolume_Scroll(Nothing, Nothing)
                     If rbSubtitleBuildIn.Checked Then
                         ' The built-in track is picked after the restart, since the new playback
                         ' does not carry the earlier selection.

@@ -51,9 +51,9 @@ Public Class frmFileInformation
         If m.Msg = WM_NCHITTEST Then
             If True Then
                 ' LParam holds screen coordinates, with X in the low 16 bits and Y in the high 16
-                ' bits.
-                Dim pos As New Point(m.LParam.ToInt32 And 65535, _
-                                m.LParam.ToInt32 >> 16 And 65535)
+                ' bits, each signed (negative left of or above the primary screen).
+                Dim pos As New Point(CInt((m.LParam.ToInt64 And 65535 Xor 32768) - 32768), _
+                                CInt((m.LParam.ToInt64 >> 16 And 65535 Xor 32768) - 32768))
                 pos = PointToClient(pos)
                 ' A maximized window keeps the default hit test, so it cannot be resized from its
                 ' edges.

@@ -44,10 +44,10 @@ Public Class frmFullPlayer
             Case WM_NCHITTEST
                 If True Then
                     ' For WM_NCHITTEST, lParam packs the cursor position in screen coordinates: X
-                    ' in the low 16 bits, Y in the high 16 bits. It is converted to client
-                    ' coordinates before comparing with the border band.
-                    Dim pos = New Point((CInt(m.LParam) And &HFFFF), 
-                                        (CInt(m.LParam) >> 16 And &HFFFF))
+                    ' in the low 16 bits, Y in the high 16 bits, each signed. It is converted to
+                    ' client coordinates before comparing with the border band.
+                    Dim pos = New Point(CInt((m.LParam.ToInt64 And &HFFFF Xor &H8000) - &H8000), 
+                                        CInt((m.LParam.ToInt64 >> 16 And &HFFFF Xor &H8000) - &H8000))
                     pos = Me.PointToClient(pos)
 
                     ' There is no resize border while maximized, which includes full screen.
@@ -216,7 +216,7 @@ Public Class frmFullPlayer
                     Case videoSize.Double
                         Dim w = width * 2
                         Dim h = height * 2
-                        If w + 2 <= maxWidth And h <= maxHeight Then
+                        If w + 2 <= maxWidth And h + constH <= maxHeight Then
                             new_size = New Size(w + 2, h + constH)
                         Else
                             need_to_recaculating = True
@@ -225,7 +225,7 @@ Public Class frmFullPlayer
                     Case videoSize.Half
                         Dim w = CInt(width / 2)
                         Dim h = CInt(height / 2)
-                        If w + 2 <= maxWidth And h <= maxHeight Then
+                        If w + 2 <= maxWidth And h + constH <= maxHeight Then
                             new_size = New Size(w + 2, h + constH)
                         Else
                             need_to_recaculating = True

@@ -34,9 +34,8 @@ Public Class frmLoadingFiles
         Me.Icon = My.Resources.logo
 
         AddHandler Me.Load, Sub(sender As Object, e As EventArgs)
-                                ' Load overwrites the label, so a LoadingFile set before the form
-                                ' is shown is not displayed until it is set again.
-                                lblLoadingFile.Text = Lang.commLoading
+                                ' A LoadingFile set before the form is shown stays on the label.
+                                If _file = "" Then lblLoadingFile.Text = Lang.commLoading
                                 ' Centre over the owner, e.g. Left 100, Width 800, our Width 386
                                 ' gives X = 100 + 207 = 307.
                                 Me.Location = New Point(CInt(owner.Left + (owner.Width - Me.Width) / 2), CInt(owner.Top + (owner.Height - Me.Height) / 2))

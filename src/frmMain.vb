@@ -317,6 +317,8 @@ Partial Public Class frmMain
             _regionBox.StartPosition = FormStartPosition.Manual
             _regionBox.Show()
             ShapeRegionBox()
+            ' A box resized by its grips is shaped again.
+            AddHandler _regionBox.SizeChanged, AddressOf ShapeRegionBox
             AddHandler ScreenRecording.eventPaused, AddressOf ShapeRegionBox
             AddHandler ScreenRecording.eventRecording, AddressOf ShapeRegionBox
             RegisterHotkeys()

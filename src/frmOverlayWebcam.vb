@@ -211,9 +211,9 @@ Public Class frmOverlayWebcam
             Case WM_NCHITTEST
                 If True Then
                     ' WM_NCHITTEST packs the screen point into lParam, with x in the low 16 bits
-                    ' and y in the high 16 bits. PointToClient then maps it so the edge tests work
-                    ' in window pixels.
-                    Dim cursor As Point = New Point((CType(m.LParam, Int32) And 65535), (CType(m.LParam, Int32) >> 16) And 65535)
+                    ' and y in the high 16 bits, each signed. PointToClient then maps it so the
+                    ' edge tests work in window pixels.
+                    Dim cursor As Point = New Point(CInt((m.LParam.ToInt64 And 65535 Xor 32768) - 32768), CInt(((m.LParam.ToInt64 >> 16) And 65535 Xor 32768) - 32768))
                     cursor = Me.PointToClient(cursor)
                     If Me.WindowState <> FormWindowState.Maximized Then
                         If cursor.X <= space Then

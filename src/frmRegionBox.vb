@@ -181,6 +181,8 @@ Public Class frmRegionBox
                 Case SizeGrip.MiddleRight
                     Me.Width = pt.X
             End Select
+            ' The next paint moves the capture area to the new box.
+            canResetCaptureArea = True
             Me.Invalidate()
         Catch ex As Exception
             Tools.log(ex.ToString())
@@ -188,8 +190,9 @@ Public Class frmRegionBox
     End Sub
     Protected Overrides Sub OnMouseDown(ByVal e As System.Windows.Forms.MouseEventArgs)
         MyBase.OnMouseDown(e)
-        ' A drag only starts when the last hit test found a grip or the interior.
-        If _sizeGrip <> SizeGrip.None Then
+        ' A drag only starts with the left button, when the last hit test found a grip or the
+        ' interior.
+        If _sizeGrip <> SizeGrip.None AndAlso e.Button = Windows.Forms.MouseButtons.Left Then
             _mouseDown = True
         End If
     End Sub
@@ -236,6 +239,7 @@ Public Class frmRegionBox
                                        regionRect.Height - ScreenRecording.RegionBolderWidth)
 
             g.DrawRectangle(regionBorderPen, regionRect)
+            regionBorderPen.Dispose()
             Dim pausedFont As Font = New Font(Me.Font.FontFamily, 15, FontStyle.Regular, GraphicsUnit.Point)
             If ScreenRecording.Status = ScreenRecording.recordingStatus.Paused Then
                 'Draw text   
@@ -243,6 +247,7 @@ Public Class frmRegionBox
                 g.FillRectangle(Brushes.White, New Rectangle(New Point(ScreenRecording.RegionBolderWidth, ScreenRecording.RegionBolderWidth), s))
                 g.DrawString(Lang.commPaused, pausedFont, Brushes.Red, ScreenRecording.RegionBolderWidth, ScreenRecording.RegionBolderWidth)
             End If
+            pausedFont.Dispose()
             'Draw scale
             Using tFillPen As Pen = New Pen(Brushes.Transparent())
 

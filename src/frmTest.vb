@@ -43,6 +43,7 @@ Public Class frmTest
         rc = New Rectangle(rc.X + 2, rc.Y + 2, rc.Width - 4, rc.Height - 4)
 
         g.DrawRectangle(myPen, rc)
+        myPen.Dispose()
 
         Dim myFont As New Font(Me.Font.FontFamily, 15, FontStyle.Regular, GraphicsUnit.Point)
 
@@ -50,6 +51,7 @@ Public Class frmTest
             ' Offset by the border width so the caption clears the frame.
             g.DrawString(Lang.commPaused, myFont, Brushes.Red, ScreenRecording.RegionBolderWidth, ScreenRecording.RegionBolderWidth)
         End If
+        myFont.Dispose()
 
         Me.ResumeLayout()
 

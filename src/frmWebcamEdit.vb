@@ -112,11 +112,13 @@ Public Class frmWebcamEdit
                 g.FillRectangle(Brush, New Rectangle(0, 12, imageFontForeColor.Width, 12))
                 toolFontColor.Image = imageFontForeColor
             End Using
+            g.Dispose()
             g = Graphics.FromImage(imageFontBackColor)
             Using Brush As SolidBrush = New SolidBrush(rtbText.BackColor)
                 g.FillRectangle(Brush, New Rectangle(0, 12, imageFontBackColor.Width, 12))
                 toolFontBackcolor.Image = imageFontBackColor
             End Using
+            g.Dispose()
         Catch ex As Exception
             Tools.log(ex.ToString)
         End Try

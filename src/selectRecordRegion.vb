@@ -255,10 +255,11 @@ Public Class selectRecordRegion
         Try
             Dim g As Graphics = e.Graphics
             g.SmoothingMode = SmoothingMode.AntiAlias
-            g.Clip = New Region(My.Computer.Screen.Bounds)
+            g.SetClip(My.Computer.Screen.Bounds)
             Dim howTotips As String = Lang.recordHowtoTips.Replace("[#NewLine#]", vbCrLf)
             Dim tipsFont As New Font(Me.Font.FontFamily, 10, FontStyle.Regular, GraphicsUnit.Point)
             g.DrawString(howTotips, tipsFont, Brushes.White, 10, 10)
+            tipsFont.Dispose()
             If (SelectedImageRect.Width <> 0 AndAlso SelectedImageRect.Height <> 0) Then
                 Dim destRect As Rectangle = SelectedImageRect
                 ' Source and destination are the same rectangle, so the undimmed snapshot pixels
@@ -790,7 +791,7 @@ Public Class selectRecordRegion
             If bounds.IsEmpty Then
                 Return
             End If
-            g.Clip = New Region(My.Computer.Screen.Bounds)
+            g.SetClip(My.Computer.Screen.Bounds)
             Try
                 Dim sizeGripMaxBounds As New Rectangle(CInt(bounds.X - Var.sizeGripWidth / 2), CInt(bounds.Y - Var.sizeGripWidth / 2), bounds.Width + Var.sizeGripWidth, bounds.Height + Var.sizeGripWidth)
                 ' Shown only while the cursor is within the region plus half a grip around it.

@@ -84,6 +84,8 @@ Public Partial Class selectScreenshotRegion
             AddHandler textBox.TextChanged, AddressOf TextBoxTextChanged
             AddHandler textBox.SizeChanged, AddressOf TextBoxSizeChanged
             AddHandler textBox.KeyPress, AddressOf TextBoxKeyPress
+            ' Delete raises no KeyPress: it unblocks the input here.
+            AddHandler textBox.KeyDown, Sub(s As Object, k As KeyEventArgs) If k.KeyCode = Keys.Delete Then canInput = True
 
             AddHandler colorSelector.OnColorChanged, AddressOf ColorSelectorColorChanged
             AddHandler drawToolsControl.EventButtonExitClick, AddressOf DrawToolsControlButtonExitClick
@@ -420,10 +422,11 @@ Public Partial Class selectScreenshotRegion
             Dim g As Graphics = e.Graphics
             g.TextRenderingHint = Drawing.Text.TextRenderingHint.ClearTypeGridFit
             g.SmoothingMode = System.Drawing.Drawing2D.SmoothingMode.AntiAlias
-            g.Clip = New Region(My.Computer.Screen.Bounds)
+            g.SetClip(My.Computer.Screen.Bounds)
             Dim howtoTips As String = Lang.recordHowtoTips.Replace("[#NewLine#]", vbNewLine)
             Dim verdana As New Font(Me.Font.FontFamily, 10, FontStyle.Regular, GraphicsUnit.Point)
             g.DrawString(howtoTips, verdana, Brushes.White, 10, 10)
+            verdana.Dispose()
             If SelectedImageRect.Width <> 0 AndAlso SelectedImageRect.Height <> 0 Then
                 Dim rect = SelectedImageRect
                 ' Source and destination rectangles are the same, so the selection shows the
@@ -441,7 +444,7 @@ Public Partial Class selectScreenshotRegion
                 End Using
                 ' From here on everything is clipped to the selection, so annotations and previews
                 ' never paint over the darkened area.
-                g.Clip = New Region(rect)
+                g.SetClip(rect)
                 If _effectImage IsNot Nothing Then g.DrawImage(_effectImage, SelectedImageRect.Location)
                 DrawOperate(g)
                 If CurrentDrawStyle <> DrawStyle.None Then DrawTools(g, _endPoint)
@@ -648,11 +651,11 @@ Public Partial Class selectScreenshotRegion
                     Me.OperateManager.AddOperate(OperateType.DrawText, color, data)
 
                 Case DrawStyle.Line
-                    If LinePointList.Count < 2 Then Return
+                    If LinePointList.Count < 2 Then LinePointList.Clear() : Return
                     Me.OperateManager.AddOperate(OperateType.DrawLine, color, LinePointList.ToArray(), LineWidth)
                     LinePointList.Clear()
                 Case DrawStyle.HighLight
-                    If LinePointHighLightList.Count < 2 Then Return
+                    If LinePointHighLightList.Count < 2 Then LinePointHighLightList.Clear() : Return
                     Dim c As Color = Color.FromArgb(Var.highLightColorAlpha, color)
                     Me.OperateManager.AddOperate(OperateType.HighLight, c, LinePointHighLightList.ToArray(), LineWidth)
                     LinePointHighLightList.Clear()
@@ -1268,8 +1271,8 @@ Public Partial Class selectScreenshotRegion
             previousText = textBox.Text
             If Not canInput Then
                 ' Once the text box has reached the bottom of the region, typing is refused until
-                ' Delete or Backspace is pressed.
-                If e.KeyChar = Convert.ToChar(Keys.Delete) Or e.KeyChar = Convert.ToChar(Keys.Back) Then
+                ' Delete (TextBoxKeyDown) or Backspace is pressed.
+                If e.KeyChar = Convert.ToChar(Keys.Back) Then
                     canInput = True
                 Else
                     canInput = False
@@ -1329,9 +1332,8 @@ Public Partial Class selectScreenshotRegion
     Private Sub ClipCursor(reset As Boolean)
         Try
             Dim rect As Rectangle
-            ' reset True confines the cursor to the whole screen the form is on, rather than
-            ' freeing it.
-            If reset Then rect = Screen.GetBounds(Me) Else rect = SelectedImageRect
+            ' reset True frees the cursor; otherwise it is confined to the selection.
+            If reset Then NativeMethods.ClipCursor(IntPtr.Zero) : Return Else rect = SelectedImageRect
             Dim r = New NativeMethods.RECT(rect)
             NativeMethods.ClipCursor(r)
         Catch ex As Exception
@@ -1351,7 +1353,7 @@ Public Partial Class selectScreenshotRegion
                 If Not rect.IsEmpty Then rect = SelectedImageRect
             End If
             If rect.IsEmpty Then Return
-            g.Clip = New Region(My.Computer.Screen.Bounds)
+            g.SetClip(My.Computer.Screen.Bounds)
             Try
 
                 ' The magnifier is drawn only while the cursor is inside the region grown by half

@@ -140,6 +140,13 @@ Public Class DrawOnScreenTests
             tools.buttonRectangle.PerformClick()
             Drag(edit, 10, 10, 60, 60)
             Assert.AreEqual(2, marks.OperateCount)
+            ' A plain click with the line or highlight tool leaves no point for the next stroke.
+            For Each tool As ToolStripButton In {tools.buttonLine, tools.buttonHighLight}
+                tool.PerformClick()
+                Click(edit, 30, 30)
+                Drag(edit, 60, 60, 90, 90)
+                CollectionAssert.AreEqual(New Point() {New Point(60, 60), New Point(90, 90)}, marks.OperateList.Last.Data, tool.Name)
+            Next
             tools.buttonClear.PerformClick()
             Assert.AreEqual(0, marks.OperateCount, "clear")
 

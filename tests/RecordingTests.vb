@@ -60,6 +60,16 @@ Public Class RecordingTests
             bar.btnPause.PerformClick()
             Assert.AreEqual(ScreenRecording.recordingStatus.Paused, ScreenRecording.Status)
             Assert.AreEqual(Lang.mainResume, bar.btnPause.Text)
+            ' The box's bottom-right grip drags the recorded area bigger, and back.
+            For Each size As Size In {New Size(368, 288), box.Size}
+                Raise(box, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, box.Width - 2, box.Height - 2, 0))
+                Raise(box, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, box.Width - 2, box.Height - 2, 0))
+                Raise(box, "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 0, size.Width, size.Height, 0))
+                Raise(box, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, size.Width, size.Height, 0))
+                Pump(100)
+                Dim capturer As BytescoutScreenCapturingLib.CapturerClass = ScreenRecording.ScreenCapturer
+                Assert.AreEqual(New Rectangle(100, 100, size.Width - 8, size.Height - 8), New Rectangle(capturer.CaptureRectLeft, capturer.CaptureRectTop, capturer.CaptureRectWidth, capturer.CaptureRectHeight))
+            Next
             Pump(2000)
             f.menuPause.PerformClick()
             Assert.AreEqual(ScreenRecording.recordingStatus.Recording, ScreenRecording.Status)

@@ -206,6 +206,14 @@ Public Class ScreenshotTests
                                                       tools.buttonRedo.PerformClick()
                                                       Assert.AreEqual(1, picker.OperateManager.OperateCount)
                                                       Assert.AreEqual(New Rectangle(40, 40, 60, 60), picker.OperateManager.OperateList(0).Data)
+                                                      ' A plain click with the line or highlight tool leaves no point for the next stroke.
+                                                      For Each tool As ToolStripButton In {tools.buttonLine, tools.buttonHighLight}
+                                                          tool.PerformClick()
+                                                          Click(picker, 50, 50)
+                                                          Drag(picker, 60, 60, 100, 100)
+                                                          CollectionAssert.AreEqual(New Point() {New Point(60, 60), New Point(80, 80), New Point(100, 100)}, picker.OperateManager.OperateList(1).Data, tool.Name)
+                                                          tools.buttonRedo.PerformClick()
+                                                      Next
                                                       Part(Of ToolStripMenuItem)(picker, "menuItemUndo").PerformClick()
                                                       Assert.AreEqual(0, picker.OperateManager.OperateCount)
                                                       Assert.IsTrue(picker.SelectedImage)
