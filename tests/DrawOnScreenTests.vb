@@ -38,6 +38,15 @@ Public Class DrawOnScreenTests
         Return Application.OpenForms.OfType(Of editRecordRegion).Single
     End Function
 
+    ''' <summary>A region recording's control bar, shown, with its editor open.</summary>
+    Private Function EditingDuringARecording() As frmControlBar
+        Assert.IsTrue(ScreenRecording.StartRecording(ScreenRecording.recordingType.region, New Rectangle(100, 100, 320, 240), ScreenRecording.getAutoName(ScreenRecording.recordingType.region, True)))
+        Dim bar As New frmControlBar
+        bar.Show()
+        bar.btnEdit.PerformClick()
+        Return bar
+    End Function
+
     ''' <summary>True when the bar shows its draw tools at the normal height.</summary>
     Private Function ToolsOpen(ByVal bar As frmControlBar) As Boolean
         Dim open As Boolean = bar.drawToolsRecord.Visible AndAlso bar.colorSelector.Visible
@@ -102,10 +111,7 @@ Public Class DrawOnScreenTests
 
     <Test>
     Public Sub MarksComeOnMouseUpTextNeedsTypingUndoClearAndEscapeTakeThemOff()
-        Assert.IsTrue(ScreenRecording.StartRecording(ScreenRecording.recordingType.region, New Rectangle(100, 100, 320, 240), ScreenRecording.getAutoName(ScreenRecording.recordingType.region, True)))
-        Using bar As New frmControlBar
-            bar.Show()
-            bar.btnEdit.PerformClick()
+        Using bar As frmControlBar = EditingDuringARecording()
             Dim edit As editRecordRegion = Editor()
             Dim tools As DrawToolsRecord = bar.drawToolsRecord
             Dim marks As OperateManager = edit.OperateManager
@@ -166,10 +172,7 @@ Public Class DrawOnScreenTests
 
     <Test>
     Public Sub ClosingTheEditorDuringATextEntryLeavesTheNextOpeningBlank()
-        Assert.IsTrue(ScreenRecording.StartRecording(ScreenRecording.recordingType.region, New Rectangle(100, 100, 320, 240), ScreenRecording.getAutoName(ScreenRecording.recordingType.region, True)))
-        Using bar As New frmControlBar
-            bar.Show()
-            bar.btnEdit.PerformClick()
+        Using bar As frmControlBar = EditingDuringARecording()
             Dim edit As editRecordRegion = Editor()
             bar.drawToolsRecord.buttonText.PerformClick()
             Click(edit, 50, 40)

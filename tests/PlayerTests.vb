@@ -46,12 +46,8 @@ Public Class PlayerTests
     <Test>
     Public Sub PlayerKeysPauseSeekAndSetTheSound()
         Dim video As String = MakeVideo("keys.mp4", 30, withAudio:=True)
-        Using player As New frmFullPlayer
-            player.Init(video)
-            player.Show()
-            player.PlayVideo()
+        Using player As frmFullPlayer = Playing(video)
             Dim mp As Mplayer = player.MediaPlayer.Mplayer
-            Assert.IsTrue(WaitFor(Function() mp.TimePosition > 0.5, 5000))
 
             Press(player, Keys.Space)
             Assert.AreEqual(PlayerStatus.Paused, player.Status)
@@ -89,12 +85,8 @@ Public Class PlayerTests
     <Test>
     Public Sub SpaceAfterASeekWhilePausedPausesWhereTheSeekWent()
         Dim video As String = MakeVideo("seek.mp4", 60)
-        Using player As New frmFullPlayer
-            player.Init(video)
-            player.Show()
-            player.PlayVideo()
+        Using player As frmFullPlayer = Playing(video)
             Dim mp As Mplayer = player.MediaPlayer.Mplayer
-            Assert.IsTrue(WaitFor(Function() mp.TimePosition > 0.5, 5000))
             Press(player, Keys.Space)
             Press(player, Keys.Right)
             Assert.AreEqual(PlayerStatus.Playing, player.Status, "the player plays on from the seek")
@@ -268,6 +260,16 @@ Public Class PlayerTests
 
 #Region "Helpers"
     ''' <summary>Hands a key to the player as the window's key processing does.</summary>
+    ''' <summary>A shown player that has begun to play the video.</summary>
+    Private Shared Function Playing(ByVal video As String) As frmFullPlayer
+        Dim player As New frmFullPlayer
+        player.Init(video)
+        player.Show()
+        player.PlayVideo()
+        Assert.IsTrue(WaitFor(Function() player.MediaPlayer.Mplayer.TimePosition > 0.5, 5000))
+        Return player
+    End Function
+
     Private Shared Sub Press(ByVal player As frmFullPlayer, ByVal key As Keys)
         Dim msg As Message = Message.Create(player.Handle, &H100, New IntPtr(CInt(key)), IntPtr.Zero)
         GetType(frmFullPlayer).GetMethod("ProcessCmdKey", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(player, New Object() {msg, key})
