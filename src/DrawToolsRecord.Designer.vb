@@ -30,7 +30,7 @@ Partial Class DrawToolsRecord
         Me.buttonLine = New System.Windows.Forms.ToolStripButton()
         Me.buttonHighLight = New System.Windows.Forms.ToolStripButton()
         Me.toolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator()
-        Me.buttonRedo = New System.Windows.Forms.ToolStripButton()
+        Me.buttonUndo = New System.Windows.Forms.ToolStripButton()
         Me.buttonClear = New System.Windows.Forms.ToolStripButton()
         Me.toolStripSeparator2 = New System.Windows.Forms.ToolStripSeparator()
         Me.buttonExit = New System.Windows.Forms.ToolStripButton()
@@ -42,7 +42,7 @@ Partial Class DrawToolsRecord
         Me.toolStrip.CanOverflow = False
         Me.toolStrip.Dock = System.Windows.Forms.DockStyle.Fill
         Me.toolStrip.GripStyle = System.Windows.Forms.ToolStripGripStyle.Hidden
-        Me.toolStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.buttonRectangle, Me.buttonEllipse, Me.buttonArrow, Me.buttonText, Me.buttonLine, Me.buttonHighLight, Me.toolStripSeparator1, Me.buttonRedo, Me.buttonClear, Me.toolStripSeparator2, Me.buttonExit})
+        Me.toolStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.buttonRectangle, Me.buttonEllipse, Me.buttonArrow, Me.buttonText, Me.buttonLine, Me.buttonHighLight, Me.toolStripSeparator1, Me.buttonUndo, Me.buttonClear, Me.toolStripSeparator2, Me.buttonExit})
         Me.toolStrip.Location = New System.Drawing.Point(5, 0)
         Me.toolStrip.Name = "toolStrip"
         Me.toolStrip.Padding = New System.Windows.Forms.Padding(0)
@@ -97,13 +97,13 @@ Partial Class DrawToolsRecord
         Me.toolStripSeparator1.Name = "toolStripSeparator1"
         Me.toolStripSeparator1.Size = New System.Drawing.Size(6, 24)
         '
-        'buttonRedo
+        'buttonUndo
         '
-        Me.buttonRedo.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
-        Me.buttonRedo.Image = My.Resources.Resources.redo
-        Me.buttonRedo.Name = "buttonRedo"
-        Me.buttonRedo.Size = New System.Drawing.Size(23, 21)
-        Me.buttonRedo.Text = "Undo"
+        Me.buttonUndo.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.buttonUndo.Image = My.Resources.Resources.redo
+        Me.buttonUndo.Name = "buttonUndo"
+        Me.buttonUndo.Size = New System.Drawing.Size(23, 21)
+        Me.buttonUndo.Text = "Undo"
         '
         'buttonClear
         '
@@ -148,7 +148,7 @@ Partial Class DrawToolsRecord
     Friend WithEvents buttonLine As System.Windows.Forms.ToolStripButton
     Friend WithEvents buttonHighLight As System.Windows.Forms.ToolStripButton
     Friend WithEvents toolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents buttonRedo As System.Windows.Forms.ToolStripButton
+    Friend WithEvents buttonUndo As System.Windows.Forms.ToolStripButton
     Friend WithEvents buttonClear As System.Windows.Forms.ToolStripButton
     Friend WithEvents toolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents buttonExit As System.Windows.Forms.ToolStripButton

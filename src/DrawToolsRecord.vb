@@ -8,7 +8,7 @@ Public Class DrawToolsRecord
 
 #Region "Events"
     Public Event EventButtonExitClick As EventHandler
-    Public Event EventButtonRedoClick As EventHandler
+    Public Event EventButtonUndoClick As EventHandler
     ''' <summary>
     ''' Raised after a tool button was toggled; DrawStyle holds the new tool (None when the checked
     ''' tool was clicked again).
@@ -48,7 +48,7 @@ Public Class DrawToolsRecord
         buttonText.Text = Lang.editorText
         buttonLine.Text = "Pen"
         buttonHighLight.Text = "Highlight"
-        buttonRedo.Text = Lang.editorUndo
+        buttonUndo.Text = Lang.editorUndo
         buttonClear.Text = Lang.btnClear
         buttonExit.Text = Lang.btnClose
     End Sub
@@ -87,8 +87,8 @@ Public Class DrawToolsRecord
         RaiseEvent EventButtonDrawStyleClick(toolStrip, e)
     End Sub
 
-    Private Sub buttonRedo_Click(sender As Object, e As EventArgs) Handles buttonRedo.Click
-        RaiseEvent EventButtonRedoClick(toolStrip, e)
+    Private Sub buttonUndo_Click(sender As Object, e As EventArgs) Handles buttonUndo.Click
+        RaiseEvent EventButtonUndoClick(toolStrip, e)
     End Sub
 
     Private Sub buttonClear_Click(sender As Object, e As EventArgs) Handles buttonClear.Click

@@ -12,7 +12,7 @@ Public Class DrawToolsScreenshot
     Public Event EventButtonExitClick As EventHandler
     Public Event EventButtonAcceptClick As EventHandler
     Public Event EventButtonSaveClick As EventHandler
-    Public Event EventButtonRedoClick As EventHandler
+    Public Event EventButtonUndoClick As EventHandler
     ''' <summary>
     ''' Raised after a tool button was toggled; CurrentDrawStyle holds the new tool (None when the
     ''' checked tool was clicked again).
@@ -68,7 +68,7 @@ Public Class DrawToolsScreenshot
         buttonLine.Text = "Pen"
         buttonHighLight.Text = "Highlight"
         buttonImageFilter.Text = Lang.veEffect
-        buttonRedo.Text = Lang.editorUndo
+        buttonUndo.Text = Lang.editorUndo
         buttonClear.Text = Lang.btnClear
         buttonSave.Text = Lang.commSaveAs
         menuItemAcceptCopy.Text = Lang.btnCopyToClipboard
@@ -170,8 +170,8 @@ Public Class DrawToolsScreenshot
         RaiseEvent EventButtonImageFilterClick(clicked.Name)
     End Sub
 
-    Private Sub buttonRedo_Click(sender As Object, e As EventArgs) Handles buttonRedo.Click
-        RaiseEvent EventButtonRedoClick(toolStrip, e)
+    Private Sub buttonUndo_Click(sender As Object, e As EventArgs) Handles buttonUndo.Click
+        RaiseEvent EventButtonUndoClick(toolStrip, e)
     End Sub
 
     Private Sub buttonClear_Click(sender As Object, e As EventArgs) Handles buttonClear.Click

@@ -198,7 +198,7 @@ Public Class Lang
         ''' text, a label's own control follows it closely and the next pair follows after a wider gap.
         ''' Nothing entries are skipped.
         ''' </summary>
-        Public Shared Sub c(ByVal ParamArray controls() As Control)
+        Public Shared Sub Row(ByVal ParamArray controls() As Control)
             Try
                 Dim x As Integer = -1
                 For Each ctl As Control In controls

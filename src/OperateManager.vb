@@ -1,5 +1,5 @@
 ''' <summary>
-''' The marks drawn on a selection, in drawing order. RedoOperate takes back the last one.
+''' The marks drawn on a selection, in drawing order. UndoOperate takes back the last one.
 ''' </summary>
 Public Class OperateManager
     Implements IDisposable
@@ -29,7 +29,7 @@ Public Class OperateManager
     End Sub
 
     ''' <summary>Takes back the last mark (undo).</summary>
-    Public Sub RedoOperate()
+    Public Sub UndoOperate()
         If _operateList.Count > 0 Then
             _operateList.RemoveAt(_operateList.Count - 1)
         End If

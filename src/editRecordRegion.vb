@@ -164,9 +164,9 @@ Public Class editRecordRegion
                             ' twice.
                             If Not textData.Completed Then
                                 ' An unfinished text operation with no text is handed to
-                                ' RedoOperate rather than kept as an empty mark.
+                                ' UndoOperate rather than kept as an empty mark.
                                 If String.IsNullOrEmpty(oldText) Then
-                                    Me.OperateManager.RedoOperate()
+                                    Me.OperateManager.UndoOperate()
                                 Else
                                     operate.Color = oldForeColor
                                     textData.Font = oldFont
@@ -515,9 +515,9 @@ Public Class editRecordRegion
         End Select
     End Sub
 
-    Private Sub DrawToolsControlButtonRedoClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub DrawToolsControlButtonUndoClick(ByVal sender As Object, ByVal e As EventArgs)
         If Me.OperateManager.OperateCount > 0 Then
-            Me.OperateManager.RedoOperate()
+            Me.OperateManager.UndoOperate()
             Me.Invalidate()
         End If
     End Sub
@@ -552,7 +552,7 @@ Public Class editRecordRegion
             AddHandler _colorSelector.OnColorChanged, AddressOf ColorSelectorColorChanged
 
             AddHandler _drawToolsControl.EventButtonExitClick, AddressOf DrawToolsControlButtonExitClick
-            AddHandler _drawToolsControl.EventButtonRedoClick, AddressOf DrawToolsControlButtonRedoClick
+            AddHandler _drawToolsControl.EventButtonUndoClick, AddressOf DrawToolsControlButtonUndoClick
             AddHandler _drawToolsControl.EventButtonDrawStyleClick, AddressOf DrawToolsControlButtonDrawStyleClick
             AddHandler _drawToolsControl.EventButtonClearClick, AddressOf DrawToolsControlButtonClearClick
 
@@ -646,7 +646,7 @@ Public Class editRecordRegion
                     If Not textData.Completed Then
                         ' The add text operation has not complete
                         If String.IsNullOrEmpty(Me.textBox.Text) Then
-                            Me.OperateManager.RedoOperate()
+                            Me.OperateManager.UndoOperate()
                             HideTextBox()
                         Else
                             ' The stored rectangle is the text box's client area at commit time,

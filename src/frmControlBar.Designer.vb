@@ -23,7 +23,7 @@ Partial Class frmControlBar
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container
-        Me.p = New ScreenRecordingSuite.p
+        Me.p = New ScreenRecordingSuite.CaptionFrame
         Me.lblTime = New System.Windows.Forms.Label
         Me.btnPause = New System.Windows.Forms.Button
         Me.btnStop = New System.Windows.Forms.Button
@@ -161,7 +161,7 @@ Partial Class frmControlBar
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents p As ScreenRecordingSuite.p
+    Friend WithEvents p As ScreenRecordingSuite.CaptionFrame
     Friend WithEvents lblTime As System.Windows.Forms.Label
     Friend WithEvents btnPause As System.Windows.Forms.Button
     Friend WithEvents btnStop As System.Windows.Forms.Button

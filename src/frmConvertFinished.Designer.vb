@@ -26,7 +26,7 @@ Partial Class frmConvertFinished
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmConvertFinished))
         Me.lblMsg = New System.Windows.Forms.Label()
         Me.PictureBox1 = New System.Windows.Forms.PictureBox()
-        Me.p = New ScreenRecordingSuite.p()
+        Me.p = New ScreenRecordingSuite.CaptionFrame()
         Me.TimerOpacity = New System.Windows.Forms.Timer(Me.components)
         Me.cbDoNoShow = New System.Windows.Forms.CheckBox()
         Me.btnOpenFolder = New System.Windows.Forms.Button()
@@ -146,7 +146,7 @@ Partial Class frmConvertFinished
     End Sub
     Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
     Friend WithEvents lblMsg As System.Windows.Forms.Label
-    Friend WithEvents p As ScreenRecordingSuite.p
+    Friend WithEvents p As ScreenRecordingSuite.CaptionFrame
     Friend WithEvents TimerOpacity As System.Windows.Forms.Timer
     Friend WithEvents btnOpenFolder As System.Windows.Forms.Button
     Private WithEvents cbDoNoShow As System.Windows.Forms.CheckBox

@@ -67,7 +67,7 @@ Public Class frmConvertFinished
         ' Cancels the close while the form is still visible, so the first close request only
         ' starts the fade. The timer calls Close again once opacity drops to one step or less, and
         ' that call goes through.
-        If Me.Opacity > func.OpacityStep Then
+        If Me.Opacity > Fade.OpacityStep Then
             e.Cancel = True
         Else
             e.Cancel = False
@@ -77,10 +77,10 @@ Public Class frmConvertFinished
     Private Sub TimerOpacity_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerOpacity.Tick
         Select Case Me.Opacity_Action
             Case OpacityAction.Loading
-                Dim o As Double = Me.Opacity + func.OpacityStep
+                Dim o As Double = Me.Opacity + Fade.OpacityStep
                 ' The step that would reach OpacityMax ends the fade-in at OpacityMax.
-                If o >= func.OpacityMax Then
-                    Me.Opacity = func.OpacityMax
+                If o >= Fade.OpacityMax Then
+                    Me.Opacity = Fade.OpacityMax
                     Me.TimerOpacity.Enabled = False
                 Else
                     Me.Opacity = o
@@ -88,8 +88,8 @@ Public Class frmConvertFinished
 
 
             Case OpacityAction.Closing
-                Me.Opacity = Me.Opacity - func.OpacityStep
-                If Me.Opacity <= func.OpacityStep Then
+                Me.Opacity = Me.Opacity - Fade.OpacityStep
+                If Me.Opacity <= Fade.OpacityStep Then
                     Me.TimerOpacity.Enabled = False
                     Me.Close()
                 End If

@@ -23,7 +23,7 @@ Partial Class frmConverter
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
-        Me.p = New ScreenRecordingSuite.p()
+        Me.p = New ScreenRecordingSuite.CaptionFrame()
         Me.btnAdd = New System.Windows.Forms.Button()
         Me.btnVideoEdit = New System.Windows.Forms.Button()
         Me.ctlGettingStarted = New ScreenRecordingSuite.ctl_getting_started()
@@ -197,7 +197,7 @@ Partial Class frmConverter
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents p As ScreenRecordingSuite.p
+    Friend WithEvents p As ScreenRecordingSuite.CaptionFrame
     Friend WithEvents btnAdd As System.Windows.Forms.Button
     Friend WithEvents btnVideoEdit As System.Windows.Forms.Button
     Friend WithEvents ctlGettingStarted As ScreenRecordingSuite.ctl_getting_started

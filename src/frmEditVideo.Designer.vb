@@ -102,7 +102,7 @@ Partial Class frmEditVideo
         Me.TimerOpacity = New System.Windows.Forms.Timer(Me.components)
         Me.btnOK = New System.Windows.Forms.Button()
         Me.btnCancel = New System.Windows.Forms.Button()
-        Me.p = New ScreenRecordingSuite.p()
+        Me.p = New ScreenRecordingSuite.CaptionFrame()
         Me.cbKeepAspect = New System.Windows.Forms.CheckBox()
         Me.PanelLeftMenu.SuspendLayout()
         Me.PanelBOTTOM.SuspendLayout()
@@ -1473,7 +1473,7 @@ Partial Class frmEditVideo
     Friend WithEvents TimerOpacity As System.Windows.Forms.Timer
     Friend WithEvents btnOK As System.Windows.Forms.Button
     Friend WithEvents btnCancel As System.Windows.Forms.Button
-    Friend WithEvents p As ScreenRecordingSuite.p
+    Friend WithEvents p As ScreenRecordingSuite.CaptionFrame
     Friend WithEvents cbKeepAspect As System.Windows.Forms.CheckBox
 
 End Class

@@ -176,7 +176,7 @@ Partial Public Class frmEditVideo
     ''' The player raises this with the new crop rectangle, which replaces _crop only when li is
     ''' set. A value outside a numeric box's range throws and is reported.
     ''' </summary>
-    Private Sub Ctl_player1_Crop(CropInfo As Zenvitor.CropInfo) Handles player.Crop
+    Private Sub player_Crop(CropInfo As Zenvitor.CropInfo) Handles player.Crop
         Try
             If Not li Is Nothing Then
                 _crop = CropInfo
@@ -566,7 +566,7 @@ Partial Public Class frmEditVideo
 
         ' The objects are assigned as they are, so ListItem receives the same instances this
         ' dialog edited.
-        With ListItem
+        With li
             .Trim = _trim
             .Crop = _crop
             .Effect = _effect
@@ -728,7 +728,7 @@ Partial Public Class frmEditVideo
     ''' <summary>
     ''' The wheel mirrors Up and Down. A Delta of zero takes the Else branch and lowers the volume.
     ''' </summary>
-    Private Sub frmFullPlayer_MouseWheel(sender As Object, e1 As MouseEventArgs) Handles MyBase.MouseWheel
+    Private Sub frmEditVideo_MouseWheel(sender As Object, e1 As MouseEventArgs) Handles MyBase.MouseWheel
 
 
         If e1.Delta > 0 Then

@@ -5,14 +5,8 @@ Partial Public Class frmEditVideo
 
 #Region "Fields and constructor"
 
-    ''' <summary>The item edited; ListItem is the same item.</summary>
+    ''' <summary>The item edited.</summary>
     Private li As ListItem
-
-    Private ReadOnly Property ListItem As ListItem
-        Get
-            Return li
-        End Get
-    End Property
 
     ' Copies of the item's edits: OK hands them back, Cancel drops them.
     Private _trim As TrimInfo
@@ -41,11 +35,11 @@ Partial Public Class frmEditVideo
         _duration = item.Duration
         _video_width = item.VideoWidth
         _video_height = item.VideoHeight
-        _trim = ScreenRecordingSuite.ListItem.Copy(item.Trim)
-        _crop = ScreenRecordingSuite.ListItem.Copy(item.Crop)
-        _effect = ScreenRecordingSuite.ListItem.Copy(item.Effect)
-        _subtitle = ScreenRecordingSuite.ListItem.Copy(item.Subtitle)
-        _audio = ScreenRecordingSuite.ListItem.Copy(item.Audio)
+        _trim = ListItem.Copy(item.Trim)
+        _crop = ListItem.Copy(item.Crop)
+        _effect = ListItem.Copy(item.Effect)
+        _subtitle = ListItem.Copy(item.Subtitle)
+        _audio = ListItem.Copy(item.Audio)
     End Sub
 
 #End Region
@@ -170,7 +164,7 @@ Partial Public Class frmEditVideo
 
 #Region "option button"
 
-    Private Sub Ctl_options_menu_Trim_OptionsMenuClick(ByVal sender As ctl_options_menu) Handles Ctl_options_menu_Trim.OptionsMenuClick, Ctl_options_menu_Crop.OptionsMenuClick, Ctl_options_menu_Effect.OptionsMenuClick, Ctl_options_menu_Subtitle.OptionsMenuClick
+    Private Sub Ctl_options_menu_OptionsMenuClick(ByVal sender As ctl_options_menu) Handles Ctl_options_menu_Trim.OptionsMenuClick, Ctl_options_menu_Crop.OptionsMenuClick, Ctl_options_menu_Effect.OptionsMenuClick, Ctl_options_menu_Subtitle.OptionsMenuClick
         ' Only one menu entry stays selected. The choice also sets the tab and is remembered in
         ' li.LastMenuNav.
         For Each control As ctl_options_menu In PanelLeftMenu.Controls
@@ -236,7 +230,7 @@ Partial Public Class frmEditVideo
                 End If
             Next
 
-            ListItem.CheckSubtitleAfterVideoEdit()
+            li.CheckSubtitleAfterVideoEdit()
 
             Tools.log(Mplayer.LogOutputData.ToString())
 
@@ -617,7 +611,7 @@ Partial Public Class frmEditVideo
 
 #Region "Play And Stop player"
 
-    Private Sub Ctl_player1_ShowPlayedTime(ByVal sender As ctl_player, ByVal time_sec As Integer, ByVal time_str As String) Handles player.ShowPlayedTime
+    Private Sub player_ShowPlayedTime(ByVal sender As ctl_player, ByVal time_sec As Integer, ByVal time_str As String) Handles player.ShowPlayedTime
         Try
             If Mplayer IsNot Nothing Then
                 Me.lblPlayedTime.Text = time_str

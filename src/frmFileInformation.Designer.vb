@@ -24,7 +24,7 @@ Partial Class frmFileInformation
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
         Me.llCopy = New System.Windows.Forms.LinkLabel()
-        Me.p = New ScreenRecordingSuite.p()
+        Me.p = New ScreenRecordingSuite.CaptionFrame()
         Me.pContent = New ScreenRecordingSuite.myPanel()
         Me.rtbContent = New System.Windows.Forms.RichTextBox()
         Me.btnClose = New System.Windows.Forms.Button()
@@ -137,7 +137,7 @@ Partial Class frmFileInformation
 
     End Sub
     Friend WithEvents llCopy As System.Windows.Forms.LinkLabel
-    Private WithEvents p As ScreenRecordingSuite.p
+    Private WithEvents p As ScreenRecordingSuite.CaptionFrame
     Friend WithEvents pContent As ScreenRecordingSuite.myPanel
     Friend WithEvents rtbContent As System.Windows.Forms.RichTextBox
     Friend WithEvents btnClose As System.Windows.Forms.Button

@@ -50,7 +50,7 @@ Partial Class frmFullPlayer
         Me.MyVolume1 = New ScreenRecordingSuite.myVolume()
         Me.player_trackbar = New ScreenRecordingSuite.ctl_player_trackbar()
         Me.MediaPlayer = New ScreenRecordingSuite.ctl_player()
-        Me.p = New ScreenRecordingSuite.p()
+        Me.p = New ScreenRecordingSuite.CaptionFrame()
         Me.PanelPlayer.SuspendLayout()
         Me.PanelShortcutKey.SuspendLayout()
         CType(Me.btnCloseShortcutKeys, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -451,7 +451,7 @@ Partial Class frmFullPlayer
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents p As ScreenRecordingSuite.p
+    Friend WithEvents p As ScreenRecordingSuite.CaptionFrame
     Friend WithEvents PanelPlayer As System.Windows.Forms.Panel
     Friend WithEvents pControl As System.Windows.Forms.Panel
     Friend WithEvents btnPlay As System.Windows.Forms.PictureBox

@@ -301,7 +301,7 @@ Public Class frmFullPlayer
         FullName = MediaInfo.General(0).CompleteName
         MI = MediaInfo
         _image = Image
-        _init_()
+        LoadMedia()
 
     End Sub
 
@@ -309,11 +309,11 @@ Public Class frmFullPlayer
 
         FullName = FileName
         MI = New MediaInfo(FileName)
-        _init_()
+        LoadMedia()
 
     End Sub
     ''' <summary>
-    ''' Init(FileName) runs _init_, which replaces all four info objects with new default instances
+    ''' Init(FileName) runs LoadMedia, which replaces all four info objects with new default instances
     ''' while stopped. The caller's objects must therefore be assigned after that call, or they
     ''' would be overwritten.
     ''' </summary>
@@ -328,7 +328,7 @@ Public Class frmFullPlayer
 
     End Sub
 
-    Private Sub _init_()
+    Private Sub LoadMedia()
 
         ChangeVideoSize(videoSize.Normal)
 

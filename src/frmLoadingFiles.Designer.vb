@@ -22,7 +22,7 @@ Partial Class frmLoadingFiles
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.p = New ScreenRecordingSuite.p
+        Me.p = New ScreenRecordingSuite.CaptionFrame
         Me.pLoading = New System.Windows.Forms.Panel
         Me.lblLoadingFile = New System.Windows.Forms.Label
         Me.picLoading = New System.Windows.Forms.PictureBox
@@ -105,7 +105,7 @@ Partial Class frmLoadingFiles
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents p As ScreenRecordingSuite.p
+    Friend WithEvents p As ScreenRecordingSuite.CaptionFrame
     Friend WithEvents pLoading As System.Windows.Forms.Panel
     Friend WithEvents lblLoadingFile As System.Windows.Forms.Label
     Friend WithEvents picLoading As System.Windows.Forms.PictureBox

@@ -74,7 +74,7 @@ Partial Public Class frmMain
     Friend WithEvents toolstripLine2 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents toolScreenshot As System.Windows.Forms.ToolStripSplitButton
     Friend WithEvents toolCaptureCursor As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents p As ScreenRecordingSuite.p
+    Friend WithEvents p As ScreenRecordingSuite.CaptionFrame
     Friend WithEvents pBackground As System.Windows.Forms.Panel
     Friend WithEvents pContent As System.Windows.Forms.Panel
     Friend WithEvents pToolbar As System.Windows.Forms.Panel

@@ -64,12 +64,12 @@ Public Class frmOverlayWebcam
         scaleSize = Me.Width / Me.Height
 
         ' The player fills the form, so its MouseDown must also drive the form drag.
-        AddHandler cameraPlayer.MouseDown, AddressOf frmMain_MouseDown
+        AddHandler cameraPlayer.MouseDown, AddressOf cameraPlayer_MouseDown
     End Sub
 #End Region
 
 #Region "#Methods"
-    Private Sub AppInit() Handles MyBase.Load
+    Private Sub frmOverlayWebcam_Load() Handles MyBase.Load
         Me.Text = App.Name
         Me.Icon = My.Resources.logo
         Me.TopMost = True
@@ -119,7 +119,7 @@ Public Class frmOverlayWebcam
         End Try
     End Sub
 
-    Private Sub AppClose() Handles MyBase.FormClosing
+    Private Sub frmOverlayWebcam_FormClosing() Handles MyBase.FormClosing
         StopCameras()
     End Sub
 
@@ -251,16 +251,16 @@ Public Class frmOverlayWebcam
     Private mouse_down As Boolean = False
     Private mouse_offset As Point
     Private mouse_sizing As Boolean = False
-    Private Sub frmMain_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub cameraPlayer_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         mouse_down = True
         mouse_offset = e.Location
     End Sub
-    Private Sub frmMain_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cameraPlayer.MouseUp
+    Private Sub cameraPlayer_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cameraPlayer.MouseUp
         mouse_down = False
         mouse_sizing = False
     End Sub
     Private mouse_resize As Boolean = False
-    Private Sub frmMain_MouseMove(ByVal Sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cameraPlayer.MouseMove
+    Private Sub cameraPlayer_MouseMove(ByVal Sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cameraPlayer.MouseMove
         Try
             mouse_resize = False
 

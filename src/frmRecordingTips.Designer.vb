@@ -29,7 +29,7 @@ Partial Class frmRecordingTips
         Me.lblPauseHotkey = New System.Windows.Forms.Label
         Me.PictureBox1 = New System.Windows.Forms.PictureBox
         Me.lblContent = New System.Windows.Forms.Label
-        Me.p = New ScreenRecordingSuite.p
+        Me.p = New ScreenRecordingSuite.CaptionFrame
         Me.lblShowControlbar = New System.Windows.Forms.Label
         Me.MyPanel1.SuspendLayout()
         CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -179,7 +179,7 @@ Partial Class frmRecordingTips
 
     End Sub
     Friend WithEvents btnOK As System.Windows.Forms.Button
-    Friend WithEvents p As ScreenRecordingSuite.p
+    Friend WithEvents p As ScreenRecordingSuite.CaptionFrame
     Friend WithEvents MyPanel1 As ScreenRecordingSuite.myPanel
     Friend WithEvents lblContent As System.Windows.Forms.Label
     Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox

@@ -70,7 +70,7 @@ Public Class frmRecordingTips
 
             ' These handlers are attached only if nothing above throws. After an exception, Load
             ' skips the language text and OK sets no result.
-            AddHandler Me.Load, AddressOf frmMsgbox_Load
+            AddHandler Me.Load, AddressOf frmRecordingTips_Load
             AddHandler btnOK.Click, AddressOf btnOK_Click
 
 
@@ -78,7 +78,7 @@ Public Class frmRecordingTips
             Tools.log(ex.ToString)
         End Try
     End Sub
-    Private Sub frmMsgbox_Load(ByVal s As Object, ByVal e As EventArgs)
+    Private Sub frmRecordingTips_Load(ByVal s As Object, ByVal e As EventArgs)
         Me.ChangeLanguageText()
 
         Tools.PlaySound.Question()

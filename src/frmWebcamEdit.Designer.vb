@@ -50,7 +50,7 @@ Partial Public Class frmWebcamEdit
         Me.PositionImage = New ScreenRecordingSuite.ctlPosition
         Me.tabEffect = New System.Windows.Forms.TabPage
         Me.flpImageEffect = New System.Windows.Forms.FlowLayoutPanel
-        Me.p = New ScreenRecordingSuite.p
+        Me.p = New ScreenRecordingSuite.CaptionFrame
         Me.pContent.SuspendLayout()
         Me.TabControl1.SuspendLayout()
         Me.tabText.SuspendLayout()
@@ -377,7 +377,7 @@ Partial Public Class frmWebcamEdit
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents p As ScreenRecordingSuite.p
+    Friend WithEvents p As ScreenRecordingSuite.CaptionFrame
     Friend WithEvents pContent As System.Windows.Forms.Panel
     Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
     Friend WithEvents tabText As System.Windows.Forms.TabPage

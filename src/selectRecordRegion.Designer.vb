@@ -25,7 +25,7 @@ Partial Class selectRecordRegion
         Me.components = New System.ComponentModel.Container()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(selectRecordRegion))
         Me.ImageList1 = New System.Windows.Forms.ImageList(Me.components)
-        Me.pButtons = New ScreenRecordingSuite.p()
+        Me.pButtons = New ScreenRecordingSuite.CaptionFrame()
         Me.pBackground = New System.Windows.Forms.Panel()
         Me.btnOK = New System.Windows.Forms.Button()
         Me.cmbResolution = New System.Windows.Forms.ComboBox()
@@ -174,7 +174,7 @@ End Sub
     Friend WithEvents lblHeight As System.Windows.Forms.Label
     Friend WithEvents nudHeight As System.Windows.Forms.NumericUpDown
     Friend WithEvents cmbResolution As System.Windows.Forms.ComboBox
-    Friend WithEvents pButtons As ScreenRecordingSuite.p
+    Friend WithEvents pButtons As ScreenRecordingSuite.CaptionFrame
     Friend WithEvents pBackground As System.Windows.Forms.Panel
     Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
 End Class

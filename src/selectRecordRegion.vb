@@ -33,7 +33,7 @@ Public Class selectRecordRegion
 
         Me.pButtons.Text = Lang.scheduleSelectRegion
 
-        Lang.Layout.c(Me.lblWidth, Me.nudWidth, Me.lblHeight, Me.nudHeight, Me.cmbResolution, Nothing, Nothing, Nothing)
+        Lang.Layout.Row(Me.lblWidth, Me.nudWidth, Me.lblHeight, Me.nudHeight, Me.cmbResolution, Nothing, Nothing, Nothing)
 
         ' Right-align the button 5 pixels from the edge and let the combo fill the gap up to it.
         Me.btnOK.Left = Me.pBackground.Width - Me.btnOK.Width - 5
@@ -370,10 +370,10 @@ Public Class selectRecordRegion
     End Sub
 
 
-    Private Sub DrawToolsControlButtonRedoClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub DrawToolsControlButtonUndoClick(ByVal sender As Object, ByVal e As EventArgs)
         Try
             If Me.OperateManager.OperateCount > 0 Then
-                Me.OperateManager.RedoOperate()
+                Me.OperateManager.UndoOperate()
                 Me.Invalidate()
             ElseIf Me.SelectedImage Then
                 Me.ResetSelectImage()
@@ -1042,7 +1042,7 @@ Public Class selectRecordRegion
         Me.DialogResult = Windows.Forms.DialogResult.OK
     End Sub
 
-    Private Sub selectScreenRegion_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub selectRecordRegion_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Icon = My.Resources.logo
     End Sub
 

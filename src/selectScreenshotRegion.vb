@@ -91,7 +91,7 @@ Public Partial Class selectScreenshotRegion
             AddHandler drawToolsControl.EventButtonExitClick, AddressOf DrawToolsControlButtonExitClick
             AddHandler drawToolsControl.EventButtonAcceptClick, AddressOf DrawToolsControlButtonAcceptClick
             AddHandler drawToolsControl.EventButtonSaveClick, AddressOf DrawToolsControlButtonSaveClick
-            AddHandler drawToolsControl.EventButtonRedoClick, AddressOf DrawToolsControlButtonRedoClick
+            AddHandler drawToolsControl.EventButtonUndoClick, AddressOf DrawToolsControlButtonUndoClick
             AddHandler drawToolsControl.EventButtonDrawStyleClick, AddressOf DrawToolsControlButtonDrawStyleClick
             AddHandler drawToolsControl.EventButtonClearClick, AddressOf DrawToolsControlButtonClearClick
             AddHandler drawToolsControl.EventButtonImageFilterClick, AddressOf DrawToolsControlButtonImageFilterClick
@@ -99,7 +99,7 @@ Public Partial Class selectScreenshotRegion
             AddHandler menuItemExit.Click, AddressOf DrawToolsControlButtonExitClick
             AddHandler menuItemAccept.Click, AddressOf DrawToolsControlButtonAcceptClick
             AddHandler menuItemSave.Click, AddressOf DrawToolsControlButtonSaveClick
-            AddHandler menuItemUndo.Click, AddressOf DrawToolsControlButtonRedoClick
+            AddHandler menuItemUndo.Click, AddressOf DrawToolsControlButtonUndoClick
 
             ' Disabling the form after it is shown hands mouse handling to the global hook. The
             ' hook drives window picking until the first click enables the form again.
@@ -230,7 +230,7 @@ Public Partial Class selectScreenshotRegion
                             ' and colour are stored and the entry is marked complete.
                             If Not data.Completed Then
                                 If String.IsNullOrEmpty(content) Then
-                                    Me.OperateManager.RedoOperate()
+                                    Me.OperateManager.UndoOperate()
                                 Else
                                     operate.Color = color
                                     data.Font = font
@@ -738,10 +738,10 @@ Public Partial Class selectScreenshotRegion
 
     End Sub
 
-    Private Sub DrawToolsControlButtonRedoClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub DrawToolsControlButtonUndoClick(ByVal sender As Object, ByVal e As EventArgs)
         Try
             If Me.OperateManager.OperateCount > 0 Then
-                Me.OperateManager.RedoOperate()
+                Me.OperateManager.UndoOperate()
                 Me.Invalidate()
             Else
                 ' With no annotations left, undo drops the selection itself and returns to window
@@ -1238,7 +1238,7 @@ Public Partial Class selectScreenshotRegion
                             ' An empty box drops the placeholder DrawText entry instead of storing
                             ' empty text.
                             If String.IsNullOrEmpty(content) Then
-                                Me.OperateManager.RedoOperate()
+                                Me.OperateManager.UndoOperate()
                                 HideTextBox()
                             Else
                                 ' The text rectangle is taken from the box's current position and

@@ -122,7 +122,7 @@ Public Class DrawOnScreenTests
             Assert.AreEqual(0, marks.OperateCount, "not before the mouse is up")
             Mouse(edit, "Up", MouseButtons.Left, 100, 80)
             Assert.AreEqual(New Rectangle(20, 20, 80, 60), marks.OperateList.Single.Data)
-            tools.buttonRedo.PerformClick()
+            tools.buttonUndo.PerformClick()
             Assert.AreEqual(0, marks.OperateCount, "undo")
 
             ' Text: the first key of the first entry is taken; the click that ends an entry adds

@@ -182,7 +182,7 @@ Public Class ScreenshotTests
                            Drag(picker, 0, 0, Var.screenWidth - 1, Var.screenHeight - 1)
                            whole = picker.SelectedImageRect
                            picker.Enabled = True
-                           Part(Of DrawToolsScreenshot)(picker, "drawToolsControl").buttonRedo.PerformClick()
+                           Part(Of DrawToolsScreenshot)(picker, "drawToolsControl").buttonUndo.PerformClick()
                            Drag(picker, 300, 250, 100, 100)
                            upward = picker.SelectedImageRect
                            Mouse(picker, "Move", MouseButtons.None, 200, 175)
@@ -203,7 +203,7 @@ Public Class ScreenshotTests
                                                       tools.buttonRectangle.PerformClick()
                                                       Drag(picker, 40, 40, 100, 100)
                                                       Drag(picker, 120, 60, 200, 150)
-                                                      tools.buttonRedo.PerformClick()
+                                                      tools.buttonUndo.PerformClick()
                                                       Assert.AreEqual(1, picker.OperateManager.OperateCount)
                                                       Assert.AreEqual(New Rectangle(40, 40, 60, 60), picker.OperateManager.OperateList(0).Data)
                                                       ' A plain click with the line or highlight tool leaves no point for the next stroke.
@@ -212,12 +212,12 @@ Public Class ScreenshotTests
                                                           Click(picker, 50, 50)
                                                           Drag(picker, 60, 60, 100, 100)
                                                           CollectionAssert.AreEqual(New Point() {New Point(60, 60), New Point(80, 80), New Point(100, 100)}, picker.OperateManager.OperateList(1).Data, tool.Name)
-                                                          tools.buttonRedo.PerformClick()
+                                                          tools.buttonUndo.PerformClick()
                                                       Next
                                                       Part(Of ToolStripMenuItem)(picker, "menuItemUndo").PerformClick()
                                                       Assert.AreEqual(0, picker.OperateManager.OperateCount)
                                                       Assert.IsTrue(picker.SelectedImage)
-                                                      tools.buttonRedo.PerformClick()
+                                                      tools.buttonUndo.PerformClick()
                                                       Assert.IsFalse(picker.SelectedImage, "undo with no marks drops the area")
 
                                                       PickArea(picker)

@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class p
+Partial Class CaptionFrame
     Inherits System.Windows.Forms.UserControl
 
     'UserControl overrides dispose to clean up the component list.
@@ -34,13 +34,13 @@ Partial Class p
         Me.pContent.Size = New System.Drawing.Size(300, 126)
         Me.pContent.TabIndex = 10
         '
-        'p
+        'CaptionFrame
         '
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.Controls.Add(Me.pContent)
         Me.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Margin = New System.Windows.Forms.Padding(0)
-        Me.Name = "p"
+        Me.Name = "CaptionFrame"
         Me.Size = New System.Drawing.Size(300, 150)
         Me.ResumeLayout(False)
 

@@ -1,7 +1,7 @@
 ''' <summary>
 ''' Values the fading windows share.
 ''' </summary>
-Public Module func
+Public Module Fade
 
     ''' <summary>
     ''' How much the opacity changes on each tick of a fade.

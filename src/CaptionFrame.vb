@@ -7,7 +7,7 @@ Imports System.Drawing.Drawing2D
 ''' moves, minimizes, closes or hides ContainForm.
 ''' </summary>
 <DefaultEvent("eventHelp"), DefaultProperty("Text")> _
-Public Class p
+Public Class CaptionFrame
 
 #Region "Declare"
     ''' <summary>Raised when the help box of the caption is clicked.</summary>
