@@ -117,8 +117,7 @@ Public Class Var
       ' A new Cursor is built from the embedded PNG on every read, so each caller gets its own
       ' handle; the stream and images it is made from are released.
       Using stream As IO.Stream = GetResource("selectCursor.png"), png As Image = Image.FromStream(stream), bmp As New Bitmap(png)
-        Dim tc As New Cursor(bmp.GetHicon)
-        Return tc
+        Return New Cursor(bmp.GetHicon)
       End Using
     End Get
   End Property

@@ -278,8 +278,6 @@ Public Class editRecordRegion
             ' preview.
             If _selectedImageRect.Width <> 0 AndAlso _selectedImageRect.Height <> 0 Then
 
-                g.SetClip(_selectedImageRect)
-
                 DrawOperate(g)
 
                 If Not Me.CurrentDrawStyle = DrawStyle.None Then
@@ -676,7 +674,7 @@ Public Class editRecordRegion
         If Me.canInput = False Then
             ' While input is blocked, only Backspace gets through (Delete is let through in the
             ' KeyDown handler). Every other key is swallowed by setting Handled.
-            If e.KeyChar = Convert.ToChar(8) Then
+            If e.KeyChar = Convert.ToChar(Keys.Back) Then
                 Me.canInput = True
             Else
                 Me.canInput = False
@@ -694,11 +692,11 @@ Public Class editRecordRegion
             textSize = TextRenderer.MeasureText(curText, Me.textBox.Font)
         End If
 
-        ' On reaching the right edge, the width stays at the current box width (X + Width - X),
+        ' On reaching the right edge, the width stays at the current box width,
         ' and the height comes from the line count. With a font height of 13, three lines and a
         ' border offset of 2, the height is 13 * 3 + 2 = 41.
         If textLocation.X + textSize.Width > _selectedImageRect.X + _selectedImageRect.Width Then
-            textSize.Width = textLocation.X + textBox.Size.Width - textLocation.X
+            textSize.Width = textBox.Size.Width
             Dim lineCounts As Integer = textBox.GetLineFromCharIndex(textBox.TextLength) + 1
             Dim offset As Integer = textBox.Height - textBox.ClientSize.Height
             textSize.Height = textBox.Font.Height * lineCounts + offset
@@ -707,7 +705,7 @@ Public Class editRecordRegion
         ' fitting value. Assigning Text raises this handler again with that shorter text.
         If textLocation.Y + textSize.Height > _selectedImageRect.Y + _selectedImageRect.Height Then
             canInput = False
-            textSize.Height = textLocation.Y + textBox.Size.Height - textLocation.Y
+            textSize.Height = textBox.Size.Height
             textBox.Text = Me.previousText
         End If
 

@@ -79,8 +79,7 @@ Partial Public Class frmEditVideo
                 Dim ts As String = FormatTimeFromSecondsToHHMMSS(fromSeconds)
                 ' The picker is written only when the formatted text parses as a Date. Otherwise
                 ' the handler exits and _trim keeps its previous range.
-                Dim check As Boolean = Date.TryParse(ts, newTrimFromTime)
-                If check Then
+                If Date.TryParse(ts, newTrimFromTime) Then
                     dtpTrimStartTime.Value = Date.Parse(ts)
                 Else
                     Exit Sub
@@ -92,8 +91,7 @@ Partial Public Class frmEditVideo
 
                 Dim newTrimEndTime As Date
                 Dim ts As String = FormatTimeFromSecondsToHHMMSS(toSeconds)
-                Dim check As Boolean = Date.TryParse(ts, newTrimEndTime)
-                If check Then
+                If Date.TryParse(ts, newTrimEndTime) Then
                     dtpTrimEndTime.Value = Date.Parse(ts)
                 Else
                     Exit Sub
@@ -144,12 +142,12 @@ Partial Public Class frmEditVideo
 
     Private Sub trimBar_RangeChanging(sender As Object, e As EventArgs) Handles trimBar.RangeChanging
         Dim startPosition = trimBar.RangeMinimum
-        Dim destinateTime = trimBar.RangeMaximum
+        Dim endPosition = trimBar.RangeMaximum
 
         ' Builds a text date made of today's date plus the time. The implicit conversion to Date
         ' uses the current culture, and only the time part is read back when the pickers change.
         Dim minValueTimeFormat = Now.Date.Year & "-" & Now.Date.Month & "-" & Now.Date.Day & " " & Tools.FormatTimeFromSecondsToHHMMSS(startPosition)
-        Dim maxValueTimeFormat = Now.Date.Year & "-" & Now.Date.Month & "-" & Now.Date.Day & " " & Tools.FormatTimeFromSecondsToHHMMSS(destinateTime)
+        Dim maxValueTimeFormat = Now.Date.Year & "-" & Now.Date.Month & "-" & Now.Date.Day & " " & Tools.FormatTimeFromSecondsToHHMMSS(endPosition)
 
         dtpTrimStartTime.Value = minValueTimeFormat
         dtpTrimEndTime.Value = maxValueTimeFormat
@@ -693,7 +691,7 @@ Partial Public Class frmEditVideo
             bHandled = False
             Select Case keyData
                 Case Keys.Up
-                    If TrackBarVolume.Value < 10 Then TrackBarVolume.Value += 1 : TrackBarVolume_Scroll(Nothing, Nothing)
+                    If TrackBarVolume.Value < myVolume.Maximum Then TrackBarVolume.Value += 1 : TrackBarVolume_Scroll(Nothing, Nothing)
                     bHandled = True
 
 
@@ -733,7 +731,7 @@ Partial Public Class frmEditVideo
 
         If e1.Delta > 0 Then
 
-            If TrackBarVolume.Value < 10 Then TrackBarVolume.Value += 1 : TrackBarVolume_Scroll(Nothing, Nothing)
+            If TrackBarVolume.Value < myVolume.Maximum Then TrackBarVolume.Value += 1 : TrackBarVolume_Scroll(Nothing, Nothing)
 
         Else
 

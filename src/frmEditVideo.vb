@@ -257,26 +257,26 @@ Partial Public Class frmEditVideo
             ' The pickers can only hold a DateTime, so trim positions are stored as times of day
             ' on today's date: midnight stands for 0 s, and midnight plus the formatted duration
             ' stands for the end of the clip.
-            Dim dtpStartTime As String = DateAndTime.Now.Date.Year & "-" & DateAndTime.Now.Date.Month & "-" & DateAndTime.Now.Day & " " & "00:00:00"
-            Dim dtpEndTime As String = DateAndTime.Now.Date.Year & "-" & DateAndTime.Now.Date.Month & "-" & DateAndTime.Now.Day & " " & Tools.FormatTimeFromSecondsToHHMMSS(_duration)
-            Dim dtpTrimStartTime As String = DateAndTime.Now.Date.Year & "-" & DateAndTime.Now.Date.Month & "-" & DateAndTime.Now.Day & " " & Tools.FormatTimeFromSecondsToHHMMSS(_trim.StartTime)
-            Dim dtpTrimEndTime As String = DateAndTime.Now.Date.Year & "-" & DateAndTime.Now.Date.Month & "-" & DateAndTime.Now.Day & " " & Tools.FormatTimeFromSecondsToHHMMSS(_trim.EndTime)
+            Dim minDateText As String = DateAndTime.Now.Date.Year & "-" & DateAndTime.Now.Date.Month & "-" & DateAndTime.Now.Day & " " & "00:00:00"
+            Dim maxDateText As String = DateAndTime.Now.Date.Year & "-" & DateAndTime.Now.Date.Month & "-" & DateAndTime.Now.Day & " " & Tools.FormatTimeFromSecondsToHHMMSS(_duration)
+            Dim trimStartText As String = DateAndTime.Now.Date.Year & "-" & DateAndTime.Now.Date.Month & "-" & DateAndTime.Now.Day & " " & Tools.FormatTimeFromSecondsToHHMMSS(_trim.StartTime)
+            Dim trimEndText As String = DateAndTime.Now.Date.Year & "-" & DateAndTime.Now.Date.Month & "-" & DateAndTime.Now.Day & " " & Tools.FormatTimeFromSecondsToHHMMSS(_trim.EndTime)
             ' MinDate and MaxDate are set before Value because a Value outside that range throws,
             ' and the Catch would then skip the rest of the trim setup.
             With Me.dtpTrimStartTime
-                .MinDate = DateTime.Parse(dtpStartTime)
-                .MaxDate = DateTime.Parse(dtpEndTime)
+                .MinDate = DateTime.Parse(minDateText)
+                .MaxDate = DateTime.Parse(maxDateText)
                 If _trim.Enabled Then
-                    .Value = CDate(dtpTrimStartTime)
+                    .Value = CDate(trimStartText)
                 Else
                     .Value = .MinDate
                 End If
             End With
             With Me.dtpTrimEndTime
-                .MinDate = DateTime.Parse(dtpStartTime)
-                .MaxDate = DateTime.Parse(dtpEndTime)
+                .MinDate = DateTime.Parse(minDateText)
+                .MaxDate = DateTime.Parse(maxDateText)
                 If _trim.Enabled Then
-                    .Value = CDate(dtpTrimEndTime)
+                    .Value = CDate(trimEndText)
                 Else
                     .Value = .MaxDate
                 End If
@@ -355,12 +355,11 @@ Partial Public Class frmEditVideo
             If Not li.MediaFileType = Zenvitor.Mplayer.MediaFileType.AudioOnly Then
                 cbEffect.Checked = _effect.Enabled
                 If _effect.Enabled Then
-                    ' CInt rounds to the nearest whole number, with halves going to even, e.g. 2.5
-                    ' becomes 2. The numeric fields are then copied from the track bars, so both
-                    ' show the same whole value.
-                    TrackBarbrightness.Value = CInt(_effect.Brightness)
-                    TrackBarcontrast.Value = CInt(_effect.Contrast)
-                    TrackBarsaturation.Value = CInt(_effect.Saturation)
+                    ' The numeric fields are copied from the track bars, so both show the same
+                    ' value.
+                    TrackBarbrightness.Value = _effect.Brightness
+                    TrackBarcontrast.Value = _effect.Contrast
+                    TrackBarsaturation.Value = _effect.Saturation
                     nudbrightness.Value = TrackBarbrightness.Value
                     nudcontrast.Value = TrackBarcontrast.Value
                     nudsaturation.Value = TrackBarsaturation.Value

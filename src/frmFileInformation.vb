@@ -16,9 +16,9 @@ Public Class frmFileInformation
     Private Const HTBOTTOMLEFT As Integer = 16
     Private Const HTBOTTOMRIGHT As Integer = 17
     ''' <summary>
-    ''' Width in pixels of the edge strip that resizes the window; it reuses HTLEFT's value, 10.
+    ''' Width in pixels of the edge strip that resizes the window.
     ''' </summary>
-    Private space As Integer = HTLEFT
+    Private space As Integer = 10
 
     Private canChange As Boolean = False
 
@@ -49,53 +49,49 @@ Public Class frmFileInformation
         MyBase.WndProc(m)
         canChange = False
         If m.Msg = WM_NCHITTEST Then
-            If True Then
-                ' LParam holds screen coordinates, with X in the low 16 bits and Y in the high 16
-                ' bits, each signed (negative left of or above the primary screen).
-                Dim pos As New Point(CInt((m.LParam.ToInt64 And 65535 Xor 32768) - 32768), _
-                                CInt((m.LParam.ToInt64 >> 16 And 65535 Xor 32768) - 32768))
-                pos = PointToClient(pos)
-                ' A maximized window keeps the default hit test, so it cannot be resized from its
-                ' edges.
-                If Me.WindowState <> FormWindowState.Maximized Then
-                    ' Corners are tested before plain edges. With ClientSize 503x407, the point
-                    ' (2, 400) has X <= 10 and Y >= 397, so it returns 16, bottom-left.
-                    If pos.X <= space Then
-                        If pos.Y <= space Then
-                            m.Result = CType(13, IntPtr)
-                            canChange = True
-                        ElseIf pos.Y >= ClientSize.Height - space Then
-                            m.Result = CType(16, IntPtr)
-                            canChange = True
-                        Else
-                            m.Result = CType(10, IntPtr)
-                            canChange = True
-                        End If
-                    ElseIf pos.X >= ClientSize.Width - space Then
-                        If pos.Y <= space Then
-                            m.Result = CType(14, IntPtr)
-                            canChange = True
-                        ElseIf pos.Y >= ClientSize.Height - space Then
-                            m.Result = CType(17, IntPtr)
-                            canChange = True
-                        Else
-                            m.Result = CType(11, IntPtr)
-                            canChange = True
-                        End If
+            ' LParam holds screen coordinates, with X in the low 16 bits and Y in the high 16
+            ' bits, each signed (negative left of or above the primary screen).
+            Dim pos As New Point(CInt((m.LParam.ToInt64 And 65535 Xor 32768) - 32768), _
+                            CInt((m.LParam.ToInt64 >> 16 And 65535 Xor 32768) - 32768))
+            pos = PointToClient(pos)
+            ' A maximized window keeps the default hit test, so it cannot be resized from its
+            ' edges.
+            If Me.WindowState <> FormWindowState.Maximized Then
+                ' Corners are tested before plain edges. With ClientSize 503x407, the point
+                ' (2, 400) has X <= 10 and Y >= 397, so it returns 16, bottom-left.
+                If pos.X <= space Then
+                    If pos.Y <= space Then
+                        m.Result = CType(HTTOPLEFT, IntPtr)
+                        canChange = True
+                    ElseIf pos.Y >= ClientSize.Height - space Then
+                        m.Result = CType(HTBOTTOMLEFT, IntPtr)
+                        canChange = True
                     Else
-                        ' In the middle columns only the top or bottom strip matches. The interior
-                        ' keeps the base result.
-                        If pos.Y <= space Then
-                            m.Result = CType(12, IntPtr)
-                            canChange = True
-                        ElseIf pos.Y >= ClientSize.Height - space Then
-                            m.Result = CType(15, IntPtr)
-                            canChange = True
-                        End If
+                        m.Result = CType(HTLEFT, IntPtr)
+                        canChange = True
+                    End If
+                ElseIf pos.X >= ClientSize.Width - space Then
+                    If pos.Y <= space Then
+                        m.Result = CType(HTTOPRIGHT, IntPtr)
+                        canChange = True
+                    ElseIf pos.Y >= ClientSize.Height - space Then
+                        m.Result = CType(HTBOTTOMRIGHT, IntPtr)
+                        canChange = True
+                    Else
+                        m.Result = CType(HTRIGHT, IntPtr)
+                        canChange = True
+                    End If
+                Else
+                    ' In the middle columns only the top or bottom strip matches. The interior
+                    ' keeps the base result.
+                    If pos.Y <= space Then
+                        m.Result = CType(HTTOP, IntPtr)
+                        canChange = True
+                    ElseIf pos.Y >= ClientSize.Height - space Then
+                        m.Result = CType(HTBOTTOM, IntPtr)
+                        canChange = True
                     End If
                 End If
-            Else
-
             End If
         End If
 

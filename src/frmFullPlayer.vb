@@ -42,58 +42,55 @@ Public Class frmFullPlayer
         canChange = False
         Select Case m.Msg
             Case WM_NCHITTEST
-                If True Then
-                    ' For WM_NCHITTEST, lParam packs the cursor position in screen coordinates: X
-                    ' in the low 16 bits, Y in the high 16 bits, each signed. It is converted to
-                    ' client coordinates before comparing with the border band.
-                    Dim pos = New Point(CInt((m.LParam.ToInt64 And &HFFFF Xor &H8000) - &H8000), 
-                                        CInt((m.LParam.ToInt64 >> 16 And &HFFFF Xor &H8000) - &H8000))
-                    pos = Me.PointToClient(pos)
+                ' For WM_NCHITTEST, lParam packs the cursor position in screen coordinates: X
+                ' in the low 16 bits, Y in the high 16 bits, each signed. It is converted to
+                ' client coordinates before comparing with the border band.
+                Dim pos = New Point(CInt((m.LParam.ToInt64 And &HFFFF Xor &H8000) - &H8000), 
+                                    CInt((m.LParam.ToInt64 >> 16 And &HFFFF Xor &H8000) - &H8000))
+                pos = Me.PointToClient(pos)
 
-                    ' There is no resize border while maximized, which includes full screen.
-                    If (WindowState <> FormWindowState.Maximized) Then
+                ' There is no resize border while maximized, which includes full screen.
+                If (WindowState <> FormWindowState.Maximized) Then
 
-                        ' Corners are tested before plain edges, so a point inside both bands
-                        ' resizes diagonally. Example with space = 10 on a 648x505 client: (640,
-                        ' 500) gives X >= 638 and Y >= 495, so the result is HTBOTTOMRIGHT.
-                        If (pos.X <= space) Then
+                    ' Corners are tested before plain edges, so a point inside both bands
+                    ' resizes diagonally. Example with space = 10 on a 648x505 client: (640,
+                    ' 500) gives X >= 638 and Y >= 495, so the result is HTBOTTOMRIGHT.
+                    If (pos.X <= space) Then
 
-                            If (pos.Y <= space) Then
-                                m.Result = CType(HTTOPLEFT, IntPtr)
-                                canChange = True
-                            ElseIf (pos.Y >= (ClientSize.Height - space)) Then
-                                m.Result = CType(HTBOTTOMLEFT, IntPtr)
-                                canChange = True
-                            Else
-                                m.Result = CType(HTLEFT, IntPtr)
-                                canChange = True
-                            End If
-
-                        ElseIf (pos.X >= (ClientSize.Width - space)) Then
-
-                            If (pos.Y <= space) Then
-                                m.Result = CType(HTTOPRIGHT, IntPtr)
-                                canChange = True
-                            ElseIf (pos.Y >= (ClientSize.Height - space)) Then
-                                m.Result = CType(HTBOTTOMRIGHT, IntPtr)
-                                canChange = True
-                            Else
-                                m.Result = CType(HTRIGHT, IntPtr)
-                                canChange = True
-                            End If
-
+                        If (pos.Y <= space) Then
+                            m.Result = CType(HTTOPLEFT, IntPtr)
+                            canChange = True
+                        ElseIf (pos.Y >= (ClientSize.Height - space)) Then
+                            m.Result = CType(HTBOTTOMLEFT, IntPtr)
+                            canChange = True
                         Else
+                            m.Result = CType(HTLEFT, IntPtr)
+                            canChange = True
+                        End If
 
-                            ' A point away from every edge keeps the base result, so clicks in the
-                            ' interior behave normally.
-                            If (pos.Y <= space) Then
-                                m.Result = CType(HTTOP, IntPtr)
-                                canChange = True
-                            ElseIf (pos.Y >= (ClientSize.Height - space)) Then
-                                m.Result = CType(HTBOTTOM, IntPtr)
-                                canChange = True
-                            End If
+                    ElseIf (pos.X >= (ClientSize.Width - space)) Then
 
+                        If (pos.Y <= space) Then
+                            m.Result = CType(HTTOPRIGHT, IntPtr)
+                            canChange = True
+                        ElseIf (pos.Y >= (ClientSize.Height - space)) Then
+                            m.Result = CType(HTBOTTOMRIGHT, IntPtr)
+                            canChange = True
+                        Else
+                            m.Result = CType(HTRIGHT, IntPtr)
+                            canChange = True
+                        End If
+
+                    Else
+
+                        ' A point away from every edge keeps the base result, so clicks in the
+                        ' interior behave normally.
+                        If (pos.Y <= space) Then
+                            m.Result = CType(HTTOP, IntPtr)
+                            canChange = True
+                        ElseIf (pos.Y >= (ClientSize.Height - space)) Then
+                            m.Result = CType(HTBOTTOM, IntPtr)
+                            canChange = True
                         End If
 
                     End If
@@ -133,8 +130,7 @@ Public Class frmFullPlayer
     Dim _image As Image = Nothing
     Const constW As Integer = 2
     ''' <summary>
-    ''' Height added around the video for the caption and control bar. ExitFullScreen uses the same
-    ''' 46 px.
+    ''' Height added around the video for the caption and control bar.
     ''' </summary>
     Const constH As Integer = 46
     Dim hasVolume As Boolean = True
@@ -194,8 +190,8 @@ Public Class frmFullPlayer
 
     ''' <summary>
     ''' Resizes the window so the video area shows the first video stream at half, normal or double
-    ''' size. The window is video width + 2 by video height + constH. Audio-only media leaves the
-    ''' window unchanged.
+    ''' size. The window is video width + constW by video height + constH. Audio-only media leaves
+    ''' the window unchanged.
     ''' </summary>
     Private Sub ChangeVideoSize(ByVal target_size As videoSize, Optional ByVal ChangeLocation As Boolean = False)
 
@@ -216,8 +212,8 @@ Public Class frmFullPlayer
                     Case videoSize.Double
                         Dim w = width * 2
                         Dim h = height * 2
-                        If w + 2 <= maxWidth And h + constH <= maxHeight Then
-                            new_size = New Size(w + 2, h + constH)
+                        If w + constW <= maxWidth And h + constH <= maxHeight Then
+                            new_size = New Size(w + constW, h + constH)
                         Else
                             need_to_recaculating = True
                         End If
@@ -225,8 +221,8 @@ Public Class frmFullPlayer
                     Case videoSize.Half
                         Dim w = CInt(width / 2)
                         Dim h = CInt(height / 2)
-                        If w + 2 <= maxWidth And h + constH <= maxHeight Then
-                            new_size = New Size(w + 2, h + constH)
+                        If w + constW <= maxWidth And h + constH <= maxHeight Then
+                            new_size = New Size(w + constW, h + constH)
                         Else
                             need_to_recaculating = True
                         End If
@@ -235,8 +231,8 @@ Public Class frmFullPlayer
                     Case videoSize.Normal
                         Dim w = width
                         Dim h = height
-                        If w + 2 <= maxWidth And h + constH <= maxHeight Then
-                            new_size = New Size(w + 2, h + constH)
+                        If w + constW <= maxWidth And h + constH <= maxHeight Then
+                            new_size = New Size(w + constW, h + constH)
                         Else
                             need_to_recaculating = True
                         End If
@@ -250,16 +246,16 @@ Public Class frmFullPlayer
                 If need_to_recaculating Then
                     If width > height Then
                         Dim x = maxWidth
-                        Dim y = CInt((maxWidth - 2) * height / width + constH)
+                        Dim y = CInt((maxWidth - constW) * height / width + constH)
                         If y > maxHeight Then
                             y = maxHeight
-                            x = CInt((maxHeight - constH) * width / height + 2)
+                            x = CInt((maxHeight - constH) * width / height + constW)
                         End If
                         new_size = New Size(x, y)
                     Else
                         ' Portrait or square video always fills the working-area height, and the
                         ' width follows from the aspect.
-                        Dim x = CInt((maxHeight - constH) * width / height + 2)
+                        Dim x = CInt((maxHeight - constH) * width / height + constW)
                         Dim y = maxHeight
                         new_size = New Size(x, y)
                     End If
@@ -360,7 +356,6 @@ Public Class frmFullPlayer
                 picAD.Image = Nothing
             End If
 
-            Dim Size_ = MI.General(0).FileSize
             ' PlayTime is in milliseconds; for example, 125500 gives 125.5 seconds.
             Dim length As String = CStr(CDbl(MI.General(0).PlayTime) / 1000)
             lblPlayedTime.Text = String.Format("00:00:00 / {0}", FormatTimeFromSecondsToHHMMSS(CDbl(length)))
@@ -427,9 +422,9 @@ Public Class frmFullPlayer
             Dim item As String = CStr(list.Item(i))
             ' Each entry is split at the comma into name and key. The Lang texts must not contain
             ' a comma, or the key column shows part of the name.
-            Dim In_ = item.Split(","c)
-            Dim key As String = In_(0)
-            Dim value As String = In_(1)
+            Dim parts = item.Split(","c)
+            Dim key As String = parts(0)
+            Dim value As String = parts(1)
 
             Dim lblk As New Label
             With lblk
@@ -717,8 +712,7 @@ Public Class frmFullPlayer
     Private Sub MyVolume1_Scroll(sender As Object, e As EventArgs) Handles MyVolume1.Scroll
         ' The volume slider is scaled 0 to 10 into 0 to 100. The setting is saved to Config, and
         ' the mute icon is reset.
-        Dim v As Integer = MyVolume1.Value * 10
-        MediaPlayer.Mplayer.SetVolume(v)
+        MediaPlayer.Mplayer.SetVolume(MyVolume1.Value * 10)
         hasVolume = True
         btnVolume.Image = My.Resources.volume_normal
         Config.PlayerVolume = MyVolume1.Value
@@ -750,7 +744,7 @@ Public Class frmFullPlayer
 
             Select Case keyData
                 Case Keys.Up
-                    If MyVolume1.Value < 10 Then
+                    If MyVolume1.Value < myVolume.Maximum Then
                         MyVolume1.Value += 1
                         MyVolume1_Scroll(Nothing, Nothing)
                     End If
@@ -767,8 +761,7 @@ Public Class frmFullPlayer
                     If Not Status = PlayerStatus.Stopped Then
                         If player_trackbar.Value < player_trackbar.Max Then
                             ' The trackbar counts seconds, so Right and Left jump 20 seconds.
-                            Dim i As Integer = player_trackbar.Value + 20
-                            player_trackbar.Value = i
+                            player_trackbar.Value += 20
                             player_trackbar_Scroll(Nothing, Nothing)
                         End If
                     End If
@@ -777,8 +770,7 @@ Public Class frmFullPlayer
                 Case Keys.Left
                     If Not Status = PlayerStatus.Stopped Then
                         If player_trackbar.Value > player_trackbar.Min Then
-                            Dim i As Integer = player_trackbar.Value - 20
-                            player_trackbar.Value = i
+                            player_trackbar.Value -= 20
                             player_trackbar_Scroll(Nothing, Nothing)
                         End If
                     End If
@@ -884,7 +876,7 @@ Public Class frmFullPlayer
 
     Private Sub frmFullPlayer_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseWheel
         If e.Delta > 0 Then
-            If MyVolume1.Value < 10 Then
+            If MyVolume1.Value < myVolume.Maximum Then
                 MyVolume1.Value += 1
                 MyVolume1_Scroll(Nothing, Nothing)
             End If
@@ -918,7 +910,7 @@ Public Class frmFullPlayer
 
     ''' <summary>
     ''' Bounds go back to the working area, and the saved size is restored. The player panel is
-    ''' sized to the window minus 2 px and constH in height.
+    ''' sized to the window minus constW in width and constH in height.
     ''' </summary>
     Public Sub ExitFullScreen()
         Opacity = 0
@@ -933,11 +925,11 @@ Public Class frmFullPlayer
         PanelPlayerControl.Visible = True
         PanelPlayer.Dock = DockStyle.None
         ' Mono does not give back the place the panel had before it was docked: below the caption.
-        PanelPlayer.Location = New Point(1, 24)
+        PanelPlayer.Location = New Point(1, CaptionFrame.CaptionHeight)
 
         PanelPlayer.Anchor = AnchorStyles.Top Or AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right
-        PanelPlayer.Width = CInt(Me.Width - 2)
-        PanelPlayer.Height = CInt(Me.Height - 46)
+        PanelPlayer.Width = Me.Width - constW
+        PanelPlayer.Height = Me.Height - constH
 
         MediaPlayer.LineWidth = 0
         MediaPlayer.Dock = DockStyle.Fill

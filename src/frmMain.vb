@@ -112,7 +112,7 @@ Partial Public Class frmMain
         Dim duration As String = ""
         Try
             Dim mi As New MediaInfo(file)
-            duration = FormatTimeFromSecondsToHHMMSS(CDbl(Val(mi.General(0).PlayTime)) / 1000)
+            duration = FormatTimeFromSecondsToHHMMSS(Val(mi.General(0).PlayTime) / 1000)
         Catch ex As Exception
             log(ex.ToString)
         End Try

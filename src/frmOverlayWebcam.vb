@@ -11,8 +11,8 @@ Public Class frmOverlayWebcam
     Private videoSource As VideoCaptureDevice
     Private recordRect As Rectangle = New Rectangle()
     Private canResizeWebcam As Boolean = False
-    Private scaleSize As Double = 1
-    Private scaleNeed As Boolean = True
+    Private aspectRatio As Double = 1
+    Private keepAspectRatio As Boolean = True
 
 #Region "#Properties"
     <Runtime.InteropServices.DllImport("user32.dll")> _
@@ -41,10 +41,9 @@ Public Class frmOverlayWebcam
     Private Const HTBOTTOMRIGHT = 17
 
     ''' <summary>
-    ''' This is the edge band width in pixels for resize hit tests, with the value taken from
-    ''' HTLEFT.
+    ''' This is the edge band width in pixels for resize hit tests.
     ''' </summary>
-    Private space As Integer = HTLEFT
+    Private space As Integer = 10
 #End Region
 
 #Region "#Constructors"
@@ -61,7 +60,7 @@ Public Class frmOverlayWebcam
 
         ' The ratio comes from the designer size before any resize: 162 / 122 ≈ 1.328. The
         ' Shift-resize later keeps this value.
-        scaleSize = Me.Width / Me.Height
+        aspectRatio = Me.Width / Me.Height
 
         ' The player fills the form, so its MouseDown must also drive the form drag.
         AddHandler cameraPlayer.MouseDown, AddressOf cameraPlayer_MouseDown
@@ -90,8 +89,7 @@ Public Class frmOverlayWebcam
                 End If
 
                 For Each item As KeyValuePair(Of Integer, String) In webCamsAforge
-                    Dim strWebcam As String = item.Value
-                    If strWebcam = targetWebCam Then
+                    If item.Value = targetWebCam Then
                         index = item.Key
                         Exit For
                     End If
@@ -152,16 +150,16 @@ Public Class frmOverlayWebcam
         Me.SuspendLayout()
         Try
             If ModifierKeys = Keys.Shift Then
-                scaleNeed = True
+                keepAspectRatio = True
             Else
-                scaleNeed = False
+                keepAspectRatio = False
             End If
-            If scaleNeed Then
+            If keepAspectRatio Then
                 Me.Width = w
                 ' The Double result is rounded into the Integer height. For example, width 200
                 ' gives 200 / 1.328 ≈ 150.6, so the height becomes 151. The clamped h is not used
                 ' in this branch.
-                Me.Height = w / scaleSize
+                Me.Height = w / aspectRatio
             Else
                 Me.Width = w
                 Me.Height = h
@@ -209,35 +207,33 @@ Public Class frmOverlayWebcam
 
         Select Case m.Msg
             Case WM_NCHITTEST
-                If True Then
-                    ' WM_NCHITTEST packs the screen point into lParam, with x in the low 16 bits
-                    ' and y in the high 16 bits, each signed. PointToClient then maps it so the
-                    ' edge tests work in window pixels.
-                    Dim cursor As Point = New Point(CInt((m.LParam.ToInt64 And 65535 Xor 32768) - 32768), CInt(((m.LParam.ToInt64 >> 16) And 65535 Xor 32768) - 32768))
-                    cursor = Me.PointToClient(cursor)
-                    If Me.WindowState <> FormWindowState.Maximized Then
-                        If cursor.X <= space Then
-                            If cursor.Y <= space Then
-                                m.Result = HTTOPLEFT
-                            ElseIf cursor.Y >= Me.ClientSize.Height - space Then
-                                m.Result = HTBOTTOMLEFT
-                            Else
-                                m.Result = HTLEFT
-                            End If
-                        ElseIf cursor.X >= Me.ClientSize.Width - space Then
-                            If cursor.Y <= space Then
-                                m.Result = HTTOPRIGHT
-                            ElseIf cursor.Y >= Me.ClientSize.Height - space Then
-                                m.Result = HTBOTTOMRIGHT
-                            Else
-                                m.Result = HTRIGHT
-                            End If
+                ' WM_NCHITTEST packs the screen point into lParam, with x in the low 16 bits
+                ' and y in the high 16 bits, each signed. PointToClient then maps it so the
+                ' edge tests work in window pixels.
+                Dim cursor As Point = New Point(CInt((m.LParam.ToInt64 And 65535 Xor 32768) - 32768), CInt(((m.LParam.ToInt64 >> 16) And 65535 Xor 32768) - 32768))
+                cursor = Me.PointToClient(cursor)
+                If Me.WindowState <> FormWindowState.Maximized Then
+                    If cursor.X <= space Then
+                        If cursor.Y <= space Then
+                            m.Result = HTTOPLEFT
+                        ElseIf cursor.Y >= Me.ClientSize.Height - space Then
+                            m.Result = HTBOTTOMLEFT
                         Else
-                            If cursor.Y <= space Then
-                                m.Result = HTTOP
-                            ElseIf cursor.Y >= Me.ClientSize.Height - space Then
-                                m.Result = HTBOTTOM
-                            End If
+                            m.Result = HTLEFT
+                        End If
+                    ElseIf cursor.X >= Me.ClientSize.Width - space Then
+                        If cursor.Y <= space Then
+                            m.Result = HTTOPRIGHT
+                        ElseIf cursor.Y >= Me.ClientSize.Height - space Then
+                            m.Result = HTBOTTOMRIGHT
+                        Else
+                            m.Result = HTRIGHT
+                        End If
+                    Else
+                        If cursor.Y <= space Then
+                            m.Result = HTTOP
+                        ElseIf cursor.Y >= Me.ClientSize.Height - space Then
+                            m.Result = HTBOTTOM
                         End If
                     End If
                 End If
@@ -271,7 +267,7 @@ Public Class frmOverlayWebcam
             End If
 
             Dim mouse_rect As Rectangle = Me.RectangleToScreen(Me.DisplayRectangle)
-            Dim grip_size As Integer = HTLEFT
+            Dim grip_size As Integer = space
             ' This is the bottom-right grip square in screen coordinates. Width and Height equal
             ' the client size because the form has no border.
             mouse_rect = New Rectangle(mouse_rect.X + (Me.Width - grip_size), mouse_rect.Y + (Me.Height - grip_size), grip_size, grip_size)

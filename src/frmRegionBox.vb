@@ -67,18 +67,15 @@ Public Class frmRegionBox
             Dim centerx As Integer = rect.X + rect.Width \ 2
             Dim centery As Integer = rect.Y + rect.Height \ 2
             _sizeGripRectList = New Dictionary(Of SizeGrip, Rectangle)()
-            _sizeGripRectList.Clear()
-            ' CShort throws OverflowException above 32767. The exception is caught and logged, and
-            ' no grips are added.
-            Dim width_ As Short = CShort(ScreenRecording.RegionBolderWidth)
-            _sizeGripRectList.Add(SizeGrip.TopLeft, New Rectangle(x, y, width_, width_))
-            _sizeGripRectList.Add(SizeGrip.TopRight, New Rectangle(rect.Right - width_, y, width_, width_))
-            _sizeGripRectList.Add(SizeGrip.BottomLeft, New Rectangle(x, rect.Bottom - width_, width_, width_))
-            _sizeGripRectList.Add(SizeGrip.BottomRight, New Rectangle(rect.Right - width_, rect.Bottom - width_, width_, width_))
-            _sizeGripRectList.Add(SizeGrip.TopCenter, New Rectangle(centerx, y, width_, width_))
-            _sizeGripRectList.Add(SizeGrip.BottomCenter, New Rectangle(centerx, rect.Bottom - width_, width_, width_))
-            _sizeGripRectList.Add(SizeGrip.MiddleLeft, New Rectangle(x, centery, width_, width_))
-            _sizeGripRectList.Add(SizeGrip.MiddleRight, New Rectangle(rect.Right - width_, centery, width_, width_))
+            Dim gripSize As Integer = ScreenRecording.RegionBolderWidth
+            _sizeGripRectList.Add(SizeGrip.TopLeft, New Rectangle(x, y, gripSize, gripSize))
+            _sizeGripRectList.Add(SizeGrip.TopRight, New Rectangle(rect.Right - gripSize, y, gripSize, gripSize))
+            _sizeGripRectList.Add(SizeGrip.BottomLeft, New Rectangle(x, rect.Bottom - gripSize, gripSize, gripSize))
+            _sizeGripRectList.Add(SizeGrip.BottomRight, New Rectangle(rect.Right - gripSize, rect.Bottom - gripSize, gripSize, gripSize))
+            _sizeGripRectList.Add(SizeGrip.TopCenter, New Rectangle(centerx, y, gripSize, gripSize))
+            _sizeGripRectList.Add(SizeGrip.BottomCenter, New Rectangle(centerx, rect.Bottom - gripSize, gripSize, gripSize))
+            _sizeGripRectList.Add(SizeGrip.MiddleLeft, New Rectangle(x, centery, gripSize, gripSize))
+            _sizeGripRectList.Add(SizeGrip.MiddleRight, New Rectangle(rect.Right - gripSize, centery, gripSize, gripSize))
         Catch ex As Exception
             Tools.log(ex.ToString())
         End Try
@@ -153,31 +150,31 @@ Public Class frmRegionBox
                     ' pt is client-relative. Moving Top by pt.Y and growing Height by -pt.Y keeps
                     ' the bottom fixed. For example, Top 100, Height 300 and pt.Y -10 give Top 90
                     ' and Height 310.
-                    Me.Top = top_ - (0 - pt.Y)
-                    Me.Height = height_ + (0 - pt.Y)
-                    Me.Left = left_ - (0 - pt.X)
-                    Me.Width = width_ + (0 - pt.X)
+                    Me.Top = top_ + pt.Y
+                    Me.Height = height_ - pt.Y
+                    Me.Left = left_ + pt.X
+                    Me.Width = width_ - pt.X
                 Case SizeGrip.TopRight
-                    Me.Top = top_ - (0 - pt.Y)
-                    Me.Height = height_ + (0 - pt.Y)
+                    Me.Top = top_ + pt.Y
+                    Me.Height = height_ - pt.Y
                     ' With no border the client origin is the form origin, so the pointer position
                     ' is the new width or height for right and bottom grips.
                     Me.Width = pt.X
                 Case SizeGrip.BottomLeft
                     Me.Height = pt.Y
-                    Me.Left = left_ - (0 - pt.X)
-                    Me.Width = width_ + (0 - pt.X)
+                    Me.Left = left_ + pt.X
+                    Me.Width = width_ - pt.X
                 Case SizeGrip.BottomRight
                     Me.Height = pt.Y
                     Me.Width = pt.X
                 Case SizeGrip.TopCenter
-                    Me.Top = top_ - (0 - pt.Y)
-                    Me.Height = height_ + (0 - pt.Y)
+                    Me.Top = top_ + pt.Y
+                    Me.Height = height_ - pt.Y
                 Case SizeGrip.BottomCenter
                     Me.Height = pt.Y
                 Case SizeGrip.MiddleLeft
-                    Me.Left = left_ - (0 - pt.X)
-                    Me.Width = width_ + (0 - pt.X)
+                    Me.Left = left_ + pt.X
+                    Me.Width = width_ - pt.X
                 Case SizeGrip.MiddleRight
                     Me.Width = pt.X
             End Select

@@ -130,26 +130,26 @@ Public Class frmWebcamEdit
             ' Image indexes 2 to 24 are tried. A box that yields no image is disposed, so only
             ' indexes that load appear, and in this order.
             For i = 2 To 24
-                Dim p As New webcamPicturebox
-                p.ImageIndex = i
-                AddHandler p.Click, AddressOf webcamAddImage
-                If p.Image IsNot Nothing Then
-                    flpImages.Controls.Add(p)
+                Dim thumb As New webcamPicturebox
+                thumb.ImageIndex = i
+                AddHandler thumb.Click, AddressOf webcamAddImage
+                If thumb.Image IsNot Nothing Then
+                    flpImages.Controls.Add(thumb)
                 Else
-                    p.Dispose()
+                    thumb.Dispose()
                 End If
             Next
-            For Each image As String In allEffects
-                Dim p As New webcamPicturebox
-                p.ImageFilter = image
-                AddHandler p.Click, AddressOf webcamAddFilter
-                p.DrawDoubleBorder = True
+            For Each effect As String In allEffects
+                Dim thumb As New webcamPicturebox
+                thumb.ImageFilter = effect
+                AddHandler thumb.Click, AddressOf webcamAddFilter
+                thumb.DrawDoubleBorder = True
                 ' Effects without a preview image are dropped, so they cannot be chosen. The
                 ' chosen name is kept as-is in _webcamFilter.
-                If p.Image IsNot Nothing Then
-                    flpImageEffect.Controls.Add(p)
+                If thumb.Image IsNot Nothing Then
+                    flpImageEffect.Controls.Add(thumb)
                 Else
-                    p.Dispose()
+                    thumb.Dispose()
                 End If
             Next
 
@@ -321,8 +321,7 @@ Public Class frmWebcamEdit
             Dim fileDialog As New OpenFileDialog
             With fileDialog
                 If .ShowDialog = Windows.Forms.DialogResult.OK Then
-                    Dim imageCustom As Bitmap = New Bitmap(.FileName)
-                    _webcamImage = imageCustom
+                    _webcamImage = New Bitmap(.FileName)
                 End If
             End With
         Catch ex As Exception

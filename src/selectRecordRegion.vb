@@ -480,8 +480,7 @@ Public Class selectRecordRegion
         ' height here. ImageBoundsToRect normalises it, while _selectedImageBounds keeps the raw
         ' form.
         _selectedImageBounds = Rectangle.FromLTRB(_mouseDownPoint.X, _mouseDownPoint.Y, endPoint.X, endPoint.Y)
-        Dim last As Rectangle = ImageBoundsToRect(_selectedImageBounds)
-        Return last
+        Return ImageBoundsToRect(_selectedImageBounds)
     End Function
 
     Private Sub CalCulateSizeGripRect()
@@ -520,16 +519,12 @@ Public Class selectRecordRegion
                         ' Edge grips also respond on a 2-pixel strip along the whole edge, minus
                         ' half a grip at each end where the corner grips sit.
                         rect1 = New Rectangle(CInt(rect2.X + Var.sizeGripWidth / 2), rect2.Y - 1, rect2.Width - Var.sizeGripWidth, 2)
-                        Exit Select
                     Case SizeGrip.Bottom
                         rect1 = New Rectangle(CInt(rect2.X + Var.sizeGripWidth / 2), rect2.Y + rect2.Height - 1, rect2.Width - Var.sizeGripWidth, 2)
-                        Exit Select
                     Case SizeGrip.Left
                         rect1 = New Rectangle(rect2.X - 1, CInt(rect2.Y + Var.sizeGripWidth / 2), 2, rect2.Height - Var.sizeGripWidth)
-                        Exit Select
                     Case SizeGrip.Right
                         rect1 = New Rectangle(rect2.X + rect2.Width - 1, CInt(rect2.Y + Var.sizeGripWidth / 2), 2, rect2.Height - Var.sizeGripWidth)
-                        Exit Select
                 End Select
                 If rect.Contains(point) OrElse rect1.Contains(point) Then
                     _sizeGrip = grip
@@ -545,22 +540,16 @@ Public Class selectRecordRegion
             Select Case _sizeGrip
                 Case SizeGrip.LeftTop, SizeGrip.RightBottom
                     Cursor = Cursors.SizeNWSE
-                    Exit Select
                 Case SizeGrip.RightTop, SizeGrip.LeftBottom
                     Cursor = Cursors.SizeNESW
-                    Exit Select
                 Case SizeGrip.Top, SizeGrip.Bottom
                     Cursor = Cursors.SizeNS
-                    Exit Select
                 Case SizeGrip.Right, SizeGrip.Left
                     Cursor = Cursors.SizeWE
-                    Exit Select
                 Case SizeGrip.All
                     Cursor = Cursors.SizeAll
-                    Exit Select
                 Case Else
                     Cursor = Var.CursorNormal
-                    Exit Select
             End Select
         Catch exception As Exception
             Tools.log(exception.ToString())
@@ -579,35 +568,26 @@ Public Class selectRecordRegion
                 Case SizeGrip.All
                     imageBounds.Offset(point.X - _mouseDownPoint.X, point.Y - _mouseDownPoint.Y)
                     isOffset = True
-                    Exit Select
                 Case SizeGrip.LeftTop
                     left = point.X
                     top = point.Y
-                    Exit Select
                 Case SizeGrip.RightTop
                     right = point.X
                     top = point.Y
-                    Exit Select
                 Case SizeGrip.LeftBottom
                     left = point.X
                     bottom = point.Y
-                    Exit Select
                 Case SizeGrip.RightBottom
                     right = point.X
                     bottom = point.Y
-                    Exit Select
                 Case SizeGrip.Top
                     top = point.Y
-                    Exit Select
                 Case SizeGrip.Bottom
                     bottom = point.Y
-                    Exit Select
                 Case SizeGrip.Left
                     left = point.X
-                    Exit Select
                 Case SizeGrip.Right
                     right = point.X
-                    Exit Select
             End Select
             If Not isOffset Then
                 imageBounds.X = left
@@ -649,7 +629,6 @@ Public Class selectRecordRegion
 
     Private Function ImageBoundsToRect(ByVal bounds As Rectangle) As Rectangle
         Try
-            Dim intersect As New Rectangle()
             Dim rect As Rectangle = bounds
             Dim left As Integer = 0
             Dim top As Integer = 0
@@ -670,8 +649,7 @@ Public Class selectRecordRegion
             If rect.Height = Var.screenHeight - 1 Then
                 rect.Height = Var.screenHeight
             End If
-            intersect = rect
-            Return intersect
+            Return rect
         Catch exception As Exception
             ' On an exception the function falls through and returns an empty Rectangle.
             Tools.log(exception.ToString())
@@ -861,8 +839,8 @@ Public Class selectRecordRegion
                         c = CType(_baseImage, Bitmap).GetPixel(x, y)
                         Dim sizeinfo As String = String.Format("Size: ({0} x {1})", bounds.Width, bounds.Height)
                         Dim rgbinfo As String = String.Format("RGB: ({0},{1},{2})", c.R, c.G, c.B)
-                        g.DrawString(sizeinfo, Font, brush, CInt(left + 2), CInt(magnifyMouseRect.Bottom + 4))
-                        g.DrawString(rgbinfo, Font, brush, CInt(left + 2), CInt(magnifyMouseRect.Bottom + 4 + Font.Height))
+                        g.DrawString(sizeinfo, Font, brush, left + 2, magnifyMouseRect.Bottom + 4)
+                        g.DrawString(rgbinfo, Font, brush, left + 2, magnifyMouseRect.Bottom + 4 + Font.Height)
                         pen.Width = 1
                         pen.Color = Color.White
                         g.DrawRectangle(pen, magnifyMouseRect)
@@ -951,7 +929,6 @@ Public Class selectRecordRegion
             ' Ignored during construction and Init, where filling the list and setting
             ' SelectedIndex = 0 would otherwise move a region that does not exist yet.
             If Not _isInit Then
-                Dim actionStr As String = Me.cmbResolution.Text.Trim
                 Dim region As Size = Tools.getRegionSize(Me.cmbResolution.Text)
                 ' Empty presets and presets larger than the screen are ignored.
                 If Not region.IsEmpty AndAlso region.Width <= Var.screenWidth AndAlso region.Height <= Var.screenHeight Then
@@ -998,7 +975,6 @@ Public Class selectRecordRegion
                         If height Mod 2 <> 0 Then
                             height += 1
                         End If
-                        Exit Select
                     Case numericUpDownDirection.Down, numericUpDownDirection.Left
                         If width Mod 2 <> 0 Then
                             width -= 1
@@ -1006,7 +982,6 @@ Public Class selectRecordRegion
                         If height Mod 2 <> 0 Then
                             height -= 1
                         End If
-                        Exit Select
                 End Select
                 ' If a preset matches, selecting it fires cmbResolution_SelectedIndexChanged,
                 ' which resizes the region. Only a size without a preset is applied here, and only
@@ -1019,16 +994,12 @@ Public Class selectRecordRegion
                     Select Case arrowDirection
                         Case numericUpDownDirection.Up
                             Win32.SetCursorPos(realTimeP.X, realTimeP.Y + 2)
-                            Exit Select
                         Case numericUpDownDirection.Down
                             Win32.SetCursorPos(realTimeP.X, realTimeP.Y - 2)
-                            Exit Select
                         Case numericUpDownDirection.Left
                             Win32.SetCursorPos(realTimeP.X - 2, realTimeP.Y)
-                            Exit Select
                         Case numericUpDownDirection.Right
                             Win32.SetCursorPos(realTimeP.X + 2, realTimeP.Y)
-                            Exit Select
                     End Select
                 End If
             End If

@@ -424,9 +424,9 @@ Public Partial Class selectScreenshotRegion
             g.SmoothingMode = System.Drawing.Drawing2D.SmoothingMode.AntiAlias
             g.SetClip(My.Computer.Screen.Bounds)
             Dim howtoTips As String = Lang.recordHowtoTips.Replace("[#NewLine#]", vbNewLine)
-            Dim verdana As New Font(Me.Font.FontFamily, 10, FontStyle.Regular, GraphicsUnit.Point)
-            g.DrawString(howtoTips, verdana, Brushes.White, 10, 10)
-            verdana.Dispose()
+            Dim tipsFont As New Font(Me.Font.FontFamily, 10, FontStyle.Regular, GraphicsUnit.Point)
+            g.DrawString(howtoTips, tipsFont, Brushes.White, 10, 10)
+            tipsFont.Dispose()
             If SelectedImageRect.Width <> 0 AndAlso SelectedImageRect.Height <> 0 Then
                 Dim rect = SelectedImageRect
                 ' Source and destination rectangles are the same, so the selection shows the
@@ -436,9 +436,9 @@ Public Partial Class selectScreenshotRegion
 
                 Using borderPen As New Pen(Var.borderColorRegion)
                     g.DrawRectangle(borderPen, rect)
-                    Using redBrush As New SolidBrush(Var.borderColorRegion)
+                    Using gripBrush As New SolidBrush(Var.borderColorRegion)
                         For Each gripRect In SizeGripRectList.Values
-                            g.FillRectangle(redBrush, gripRect)
+                            g.FillRectangle(gripBrush, gripRect)
                         Next
                     End Using
                 End Using
@@ -450,12 +450,12 @@ Public Partial Class selectScreenshotRegion
                 If CurrentDrawStyle <> DrawStyle.None Then DrawTools(g, _endPoint)
                 ' A dashed frame one pixel outside the live text box.
                 If textBox.Visible Then
-                    Using balckPen As New Pen(SelectedColor)
-                        balckPen.DashStyle = Drawing2D.DashStyle.DashDot
-                        balckPen.DashCap = Drawing2D.DashCap.Round
-                        balckPen.DashPattern = New Single() {9, 3, 3, 3}
+                    Using framePen As New Pen(SelectedColor)
+                        framePen.DashStyle = Drawing2D.DashStyle.DashDot
+                        framePen.DashCap = Drawing2D.DashCap.Round
+                        framePen.DashPattern = New Single() {9, 3, 3, 3}
                         Dim textRect As New Rectangle(textBox.Location - New Point(1, 1), textBox.Size + New Size(2, 2))
-                        g.DrawRectangle(balckPen, textRect)
+                        g.DrawRectangle(framePen, textRect)
                     End Using
                 End If
             Else
@@ -548,12 +548,12 @@ Public Partial Class selectScreenshotRegion
         Try
             Select Case CurrentDrawStyle
                 Case DrawStyle.Rectangle
-                    Using balckPen As New Pen(SelectedColor, LineWidth)
-                        g.DrawRectangle(balckPen, ImageBoundsToRect(Rectangle.FromLTRB(_mouseDownPoint.X, _mouseDownPoint.Y, point.X, point.Y)))
+                    Using previewPen As New Pen(SelectedColor, LineWidth)
+                        g.DrawRectangle(previewPen, ImageBoundsToRect(Rectangle.FromLTRB(_mouseDownPoint.X, _mouseDownPoint.Y, point.X, point.Y)))
                     End Using
                 Case DrawStyle.Ellipse
-                    Using redPen As New Pen(SelectedColor, LineWidth)
-                        g.DrawEllipse(redPen, ImageBoundsToRect(Rectangle.FromLTRB(_mouseDownPoint.X, _mouseDownPoint.Y, point.X, point.Y)))
+                    Using previewPen As New Pen(SelectedColor, LineWidth)
+                        g.DrawEllipse(previewPen, ImageBoundsToRect(Rectangle.FromLTRB(_mouseDownPoint.X, _mouseDownPoint.Y, point.X, point.Y)))
                     End Using
                 Case DrawStyle.Arrow
                     Using customArrowPen As New Pen(SelectedColor, LineWidth)
@@ -567,8 +567,8 @@ Public Partial Class selectScreenshotRegion
                     ' At least two points are needed to form a line.
                     If LinePointList.Count < 2 Then Return
                     Dim array = LinePointList.ToArray()
-                    Using greenPen As New Pen(SelectedColor, LineWidth)
-                        g.DrawLines(greenPen, array)
+                    Using previewPen As New Pen(SelectedColor, LineWidth)
+                        g.DrawLines(previewPen, array)
                     End Using
                 Case DrawStyle.HighLight
                     If LinePointHighLightList.Count < 2 Then Return
@@ -783,7 +783,7 @@ Public Partial Class selectScreenshotRegion
                     ' The chosen extension becomes the default format for the next save.
                     Config.screenshotOutputFormat = extension.Replace(".", "").Trim()
 
-                    Select Case extension.ToLower
+                    Select Case extension
                         Case ".bmp"
                             Image.Save(fileName, System.Drawing.Imaging.ImageFormat.Bmp)
                         Case ".jpg", ".jpeg"
@@ -921,8 +921,7 @@ Public Partial Class selectScreenshotRegion
 
 
     Private Function GetDestopImage() As Image
-        Dim bmp As Image = SCapture.FullScreen(Config.screenshotIncludeMouse)
-        Return bmp
+        Return SCapture.FullScreen(Config.screenshotIncludeMouse)
     End Function
 
     Private Function GetSelectedImageRect(ByVal endPoint As Point) As Rectangle
@@ -1300,7 +1299,7 @@ Public Partial Class selectScreenshotRegion
             ' Past the right edge of the region, the width stays as it is. The height then follows
             ' the wrapped line count of the multiline box, plus its non-client height.
             If (point.X + _size.Width > SelectedImageRect.X + SelectedImageRect.Width) Then
-                _size.Width = point.X + textBox.Size.Width - point.X
+                _size.Width = textBox.Size.Width
                 Dim lines As Integer = textBox.GetLineFromCharIndex(textBox.TextLength) + 1
 
                 Dim otherHeight As Integer = textBox.Height - textBox.ClientSize.Height
@@ -1310,7 +1309,7 @@ Public Partial Class selectScreenshotRegion
             ' blocked through canInput.
             If (point.Y + _size.Height > SelectedImageRect.Y + SelectedImageRect.Height) Then
                 canInput = False
-                _size.Height = point.Y + textBox.Size.Height - point.Y
+                _size.Height = textBox.Size.Height
                 textBox.Text = previousText
             End If
 
@@ -1360,8 +1359,8 @@ Public Partial Class selectScreenshotRegion
                 ' a grip width on each side.
                 If Not New Rectangle(CInt(rect.X - Var.sizeGripWidth / 2), CInt(rect.Y - Var.sizeGripWidth / 2), rect.Width + Var.sizeGripWidth, rect.Height + Var.sizeGripWidth).Contains(_mousePointCurrent) Then Return
 
-                Dim p As Integer = _mousePointCurrent.X + 20
-                Dim l As Integer = _mousePointCurrent.Y + 20
+                Dim left As Integer = _mousePointCurrent.X + 20
+                Dim top As Integer = _mousePointCurrent.Y + 20
 
                 ' Example with MagnifySize 25 and MagnifyTimes 5: the panel is 126 pixels wide,
                 ' which is the magnified area plus a 1-pixel border.
@@ -1371,20 +1370,18 @@ Public Partial Class selectScreenshotRegion
                 If Not rect.IsEmpty Then
                     ' The panel sits 20 pixels right of and below the cursor. It flips to the
                     ' other side when it would pass the right or bottom edge of the screen.
-                    If p + width >= Var.screenWidth Then p = _mousePointCurrent.X - width - 20
-                    If l + height >= Var.screenHeight Then l = _mousePointCurrent.Y - height - 20
-                    If p <= 0 Then p = _mousePointCurrent.X + 20
-                    If l < 0 Then l = _mousePointCurrent.Y + 20
+                    If left + width >= Var.screenWidth Then left = _mousePointCurrent.X - width - 20
+                    If top + height >= Var.screenHeight Then top = _mousePointCurrent.Y - height - 20
+                    If left <= 0 Then left = _mousePointCurrent.X + 20
+                    If top < 0 Then top = _mousePointCurrent.Y + 20
                 End If
-                Dim info As String
-                If _mousePointCurrent.X = Var.screenWidth Then info = _mousePointCurrent.X
                 Using pen0 As New Pen(Color.Black, 1), br0 As New SolidBrush(Color.Black)
-                    Dim infoRect0 As New Rectangle(p, l, width, height)
+                    Dim infoRect0 As New Rectangle(left, top, width, height)
                     g.DrawRectangle(pen0, infoRect0)
                     g.FillRectangle(br0, infoRect0)
-                    Using img As New Bitmap(CInt(Var.MagnifySize.Width), CInt(Var.MagnifySize.Height), Drawing.Imaging.PixelFormat.Format32bppArgb)
+                    Using img As New Bitmap(Var.MagnifySize.Width, Var.MagnifySize.Height, Drawing.Imaging.PixelFormat.Format32bppArgb)
                         Using g0 As Graphics = Graphics.FromImage(img)
-                            g0.SetClip(New Rectangle(0, 0, CInt(Var.MagnifySize.Width), Var.MagnifySize.Height))
+                            g0.SetClip(New Rectangle(0, 0, Var.MagnifySize.Width, Var.MagnifySize.Height))
                             ' The negative offsets shift _baseImage so that the MagnifySize block
                             ' centred on the cursor lands at the bitmap's origin.
                             Dim x As Integer = -(CInt(_mousePointCurrent.X - Var.MagnifySize.Width / 2))
@@ -1392,17 +1389,17 @@ Public Partial Class selectScreenshotRegion
                             g0.DrawImage(_baseImage, x, y)
                         End Using
                         Using imgZoom As Bitmap = Tools.MagnifyImage(img, Var.MagnifyTimes)
-                            g.DrawImage(imgZoom, p + 1, l + 1)
+                            g.DrawImage(imgZoom, left + 1, top + 1)
                         End Using
                     End Using
                     pen0.Width = Var.MagnifyTimes - 4
                     pen0.Color = Var.borderColorRegion
-                    Dim infoRect1 As New Rectangle(p + 1, l + 1, width - 2, CInt(Var.MagnifySize.Width * Var.MagnifyTimes - 2))
+                    Dim infoRect1 As New Rectangle(left + 1, top + 1, width - 2, Var.MagnifySize.Width * Var.MagnifyTimes - 2)
                     ' Crosshair through the magnified centre pixel. With an even sample size the
                     ' centre lies between two pixels, so the line is shifted by half a magnified
                     ' pixel.
-                    g.DrawLine(pen0, CInt(p + (width + If(Var.MagnifySize.Width Mod 2 = 0, Var.MagnifyTimes, 0)) / 2), l + 2, CInt(p + (width + If(Var.MagnifySize.Width Mod 2 = 0, Var.MagnifyTimes, 0)) / 2), infoRect1.Bottom - 2)
-                    g.DrawLine(pen0, p + 2, CInt(l + (infoRect1.Height + If(Var.MagnifySize.Height Mod 2 = 0, Var.MagnifyTimes, 0)) / 2), p + width - 2, CInt(l + (infoRect1.Height + If(Var.MagnifySize.Height Mod 2 = 0, Var.MagnifyTimes, 0)) / 2))
+                    g.DrawLine(pen0, CInt(left + (width + If(Var.MagnifySize.Width Mod 2 = 0, Var.MagnifyTimes, 0)) / 2), top + 2, CInt(left + (width + If(Var.MagnifySize.Width Mod 2 = 0, Var.MagnifyTimes, 0)) / 2), infoRect1.Bottom - 2)
+                    g.DrawLine(pen0, left + 2, CInt(top + (infoRect1.Height + If(Var.MagnifySize.Height Mod 2 = 0, Var.MagnifyTimes, 0)) / 2), left + width - 2, CInt(top + (infoRect1.Height + If(Var.MagnifySize.Height Mod 2 = 0, Var.MagnifyTimes, 0)) / 2))
                     Dim x0 As Integer = _mousePointCurrent.X
                     Dim y0 As Integer = _mousePointCurrent.Y
                     ' Hook positions may equal the screen width or height, one past the last
@@ -1413,13 +1410,13 @@ Public Partial Class selectScreenshotRegion
                     br0.Color = Color.White
                     Dim line1 As String = String.Format("Size: ({0} x {1})", rect.Width, rect.Height)
                     Dim line2 As String = String.Format("RGB: ({0},{1},{2})", color.R, color.G, color.B)
-                    g.DrawString(line1, Font, br0, CSng(p + 2), CSng(infoRect1.Bottom + 4))
-                    g.DrawString(line2, Font, br0, CSng(p + 2), CSng(infoRect1.Bottom + 4) + Font.Height)
+                    g.DrawString(line1, Font, br0, CSng(left + 2), CSng(infoRect1.Bottom + 4))
+                    g.DrawString(line2, Font, br0, CSng(left + 2), CSng(infoRect1.Bottom + 4) + Font.Height)
                     pen0.Width = 1
                     pen0.Color = Color.White
                     g.DrawRectangle(pen0, infoRect1)
 
-                    Dim infoRect2 As New Rectangle(p + 1, infoRect1.Bottom, infoRect1.Width, infoRect0.Height - infoRect1.Height - 2)
+                    Dim infoRect2 As New Rectangle(left + 1, infoRect1.Bottom, infoRect1.Width, infoRect0.Height - infoRect1.Height - 2)
                     g.DrawRectangle(pen0, infoRect2)
                 End Using
 
@@ -1486,7 +1483,7 @@ Public Partial Class selectScreenshotRegion
                 While Not reHwnd.Equals(IntPtr.Zero)
                     Win32.ScreenToClient(reHwnd, pnt)
                     ' Flag 0 also includes hidden and disabled child windows.
-                    reHwnd = Win32.ChildWindowFromPointEx(reHwnd, pnt, 0)
+                    reHwnd = Win32.ChildWindowFromPointEx(reHwnd, pnt, Win32.CWP_ALL)
 
                     If reHwnd.Equals(IntPtr.Zero) OrElse reHwnd.Equals(hwnd) Then Exit While
                     hwnd = reHwnd

@@ -89,7 +89,7 @@ Public Class AudioTests
             Assert.AreEqual("mp3", stream(0))
             ' The paused 1.5 s are not in it.
             Dim recorded As Double = total.Elapsed.TotalSeconds - paused.Elapsed.TotalSeconds
-            Assert.That(CDbl(Val(stream(1))), [Is].InRange(recorded - 0.4, recorded + 0.1))
+            Assert.That(Val(stream(1)), [Is].InRange(recorded - 0.4, recorded + 0.1))
         End Using
     End Sub
 
@@ -116,7 +116,7 @@ Public Class AudioTests
             Assert.IsTrue(f.Visible)
             Assert.AreEqual(0, Application.OpenForms.OfType(Of frmControlBar).Count)
             Assert.AreEqual(1, f.lvRecodList.Items.Count)
-            Assert.That(CDbl(Val(AudioStream(CStr(f.lvRecodList.Items(0).Tag))(1))), [Is].InRange(0.7, 1.5))
+            Assert.That(Val(AudioStream(CStr(f.lvRecodList.Items(0).Tag))(1)), [Is].InRange(0.7, 1.5))
         End Using
     End Sub
 

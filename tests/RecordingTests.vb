@@ -32,21 +32,21 @@ Public Class RecordingTests
         Config.hotkeyEnabled = True
         Config.hotkeyRecordingPause = "F10"
         Config.tipsHotkeyShow = True
-        Dim tipsType As Boolean = False
+        Dim hotkeyTipsShown As Boolean = False
         Dim logged As Integer = If(IO.File.Exists(Tools.LogFile), IO.File.ReadAllText(Tools.LogFile).Length, 0)
         Using f As New frmMain
             f.Show()
             Pump(100)
             Using pick As Timer = PickArea(New Size(320, 240), New Point(100, 100)),
                   answer As Timer = WhenShown(Of frmRecordingTips)(Sub(tips)
-                                                     tipsType = tips.lblPauseHotkey.Visible AndAlso Not tips.lblContent.Visible
+                                                     hotkeyTipsShown = tips.lblPauseHotkey.Visible AndAlso Not tips.lblContent.Visible
                                                      tips.cbDontShow.Checked = True
                                                      tips.btnOK.PerformClick()
                                                  End Sub)
                 f.toolRecord.PerformButtonClick()
             End Using
             ThrowDriveFailure()
-            Assert.IsTrue(tipsType, "the hotkey tips")
+            Assert.IsTrue(hotkeyTipsShown, "the hotkey tips")
             Assert.IsFalse(Config.tipsHotkeyShow)
             Assert.AreEqual(ScreenRecording.recordingStatus.Recording, ScreenRecording.Status)
             Assert.IsFalse(f.Visible)
