@@ -159,10 +159,10 @@ Public Class ctl_player
     End Function
 
     ''' <summary>
-    ''' The frame is four thin panels over the picture (the player draws beside them, not over them).
-    ''' They sit beside pVideo, not in it: once the player has ended, no window can be made inside
-    ''' the one it drew in (X BadMatch). For example a 320x240 video shown 640x480 with the frame at
-    ''' 10,20 100x50 puts the frame at 20,40 200x100 from the picture's corner.
+    ''' The frame is four thin panels over the picture (the player draws beside them, not over
+    ''' them). They sit beside pVideo, not in it: once the player has ended, no window can be made
+    ''' inside the one it drew in (X BadMatch). For example a 320x240 video shown 640x480 with the
+    ''' frame at 10,20 100x50 puts the frame at 20,40 200x100 from the picture's corner.
     ''' </summary>
     Private Sub ShowCropFrame()
         Try

@@ -309,9 +309,9 @@ Public Class frmFullPlayer
 
     End Sub
     ''' <summary>
-    ''' Init(FileName) runs LoadMedia, which replaces all four info objects with new default instances
-    ''' while stopped. The caller's objects must therefore be assigned after that call, or they
-    ''' would be overwritten.
+    ''' Init(FileName) runs LoadMedia, which replaces all four info objects with new default
+    ''' instances while stopped. The caller's objects must therefore be assigned after that call,
+    ''' or they would be overwritten.
     ''' </summary>
     Public Sub Init(ByVal FileName As String, ByVal EffectInfo As Zenvitor.EffectInfo, ByVal SubtitleInfo As Zenvitor.SubtitleInfo, ByVal AudioInfo As Zenvitor.AudioInfo, ByVal CropInfo As Zenvitor.CropInfo)
 

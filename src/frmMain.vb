@@ -713,7 +713,10 @@ Partial Public Class frmMain
         Return CStr(lvRecodList.SelectedItems(0).Tag)
     End Function
 
-    ''' <summary>The selected recording's file while it is on the disk; else "" (and a message when it is gone).</summary>
+    ''' <summary>
+    ''' The selected recording's file while it is on the disk; else "" (and a message when it is
+    ''' gone).
+    ''' </summary>
     Private Function SelectedExistingFile() As String
         Dim file As String = SelectedFile()
         If file = "" OrElse IO.File.Exists(file) Then Return file
